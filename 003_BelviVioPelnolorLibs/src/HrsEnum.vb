@@ -10,6 +10,25 @@ Public Enum HMessage
     ''' <summary>仮想運転中にPC上から指令を行った場合、指令が受け付けられないことを表すために使用
     ''' </summary>
     Interrupt = 4
+
+    ''' <summary>起動時などの状態表示（Static）。</summary>
+    S001 = [Static]
+    ''' <summary>画面の案内・状態表示（Static）。</summary>
+    Information = [Static]
+    ''' <summary>処理中の表示（Interrupt）。すぐに再描画され、結果の表示で消えます。</summary>
+    Infomation = Interrupt
+    ''' <summary>操作の結果表示（Active）。</summary>
+    Inf = Active
+    ''' <summary>操作の結果・受け付けられない操作の表示（Active）。</summary>
+    Invalid = Active
+    ''' <summary>入力チェックのエラー表示（Active）。</summary>
+    Validation = Active
+    ''' <summary>画面のエラー表示（Active）。</summary>
+    ERR = Active
+    ''' <summary>例外などシステムのエラー表示（Active）。</summary>
+    SystemMsg = Active
+    ''' <summary>一般的な情報の表示（Active）。</summary>
+    CommonInfo = Active
 End Enum
 
 ''' <summary>メッセージに付随する情報を示します。
@@ -38,4 +57,35 @@ Public Enum HMessageInfo
     ''' <summary>動作中を表します。
     ''' </summary>
     Execution = 8
+
+    ''' <summary>エラー（Error）。</summary>
+    Err = [Error]
+    ''' <summary>エラー（Error）。TipMsg で印の無いメッセージ。</summary>
+    Exclamation = [Error]
+    ''' <summary>エラー（Error、値 1）。</summary>
+    One = [Error]
+    ''' <summary>入力データのエラー（Error）。</summary>
+    Data = [Error]
+    ''' <summary>画面固有のエラー（Error）。</summary>
+    Custom = [Error]
+    ''' <summary>問い合わせ（Question）。</summary>
+    Qst = Question
+    ''' <summary>利用者への入力・操作の依頼（Question）。</summary>
+    OpeUserInputRequest = Question
+    ''' <summary>警告（Warning）。</summary>
+    Wrn = Warning
+    ''' <summary>情報（Information）。</summary>
+    Inf = Information
+    ''' <summary>情報（Information）。</summary>
+    Info = Information
+    ''' <summary>情報（Information）。</summary>
+    Informtion = Information
+    ''' <summary>処理の完了（Information）。</summary>
+    Complete = Information
+    ''' <summary>処理中（Execution）。</summary>
+    Wait = Execution
+    ''' <summary>処理中（Execution）。起動中の表示。</summary>
+    N_CNC = Execution
+    ''' <summary>動作中（Execution）。</summary>
+    Sls = Execution
 End Enum

@@ -9,22 +9,6 @@ Public Class PauseRedraw
     Implements IDisposable
 
     ''' <summary>
-    ''' Win32 メッセージ「WM_SETREDRAW」を表します。
-    ''' </summary>
-    Const WM_SETREDRAW As Int32 = &HB
-
-    ''' <summary>
-    ''' 指定されたウィンドウに、指定されたメッセージを送ります。
-    ''' </summary>
-    ''' <param name="hwnd">メッセージを送るウィンドウ</param>
-    ''' <param name="msg">送るメッセージ</param>
-    ''' <param name="wParam">追加のメッセージ固有情報</param>
-    ''' <param name="lParam">追加のメッセージ固有情報</param>
-    <DllImport("user32.dll", EntryPoint:="SendMessageW", ExactSpelling:=True, CharSet:=CharSet.Unicode)> _
-    Private Shared Function SendMessage(ByVal hwnd As IntPtr, ByVal msg As Int32, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
-    End Function
-
-    ''' <summary>
     ''' 再描画処理対象のコントロールを表します。
     ''' </summary>
     Dim m_Control As Control
@@ -35,6 +19,11 @@ Public Class PauseRedraw
     Dim m_ForceRefresh As Boolean
 
     ''' <summary>
+    ''' 再描画処理が再開されるときに再描画を要求するだけにするかどうかを表す
+    ''' </summary>
+    Dim m_JustInvalidate As Boolean
+
+    ''' <summary>
     ''' 既にリソースは解放されているかどうかを表す値です。
     ''' </summary>
     Dim m_IsDisposed As Boolean = False
@@ -43,13 +32,14 @@ Public Class PauseRedraw
     ''' 指定されたコントロールに対する再描画処理を一時的に停止します。
     ''' </summary>
     ''' <param name="ctl">再描画処理を一時停止するコントロール。</param>
-    Public Sub New(ByVal ctl As Control, Optional ByVal forceRefresh As Boolean = False)
+    Public Sub New(ByVal ctl As Control, Optional ByVal forceRefresh As Boolean = False, Optional ByVal justInvalidate As Boolean = False)
         If ctl Is Nothing Then
             Throw New ArgumentNullException("ctl")
         End If
 
         Me.m_Control = ctl
         Me.m_ForceRefresh = forceRefresh
+        Me.m_JustInvalidate = justInvalidate
 
         ' Reading Handle creates the window handle if it does not exist yet. WM_SETREDRAW does not
         ' nest: if two instances pause the same control, the first one disposed turns drawing back
@@ -70,7 +60,7 @@ Public Class PauseRedraw
                 PauseRedraw.SetRedraw(Me.m_Control, True)
                 ' Turning redraw back on does not repaint by itself. Refresh paints the control
                 ' now, while Invalidate lets it paint on the next WM_PAINT.
-                If m_ForceRefresh Then
+                If m_ForceRefresh AndAlso Not m_JustInvalidate Then
                     Me.m_Control.Refresh()
                 Else
                     Me.m_Control.Invalidate()
@@ -95,11 +85,8 @@ Public Class PauseRedraw
     ''' <param name="ctl">再描画処理の有効/無効を設定するコントロール。</param>
     ''' <param name="redeaw">有効にする場合にのみ <c>true</c>。</param>
     Public Shared Sub SetRedraw(ByVal ctl As Control, ByVal redeaw As Boolean)
-        If redeaw Then
-            ' wParam 1 enables drawing and 0 disables it; lParam is unused by this message.
-            PauseRedraw.SendMessage(ctl.Handle, PauseRedraw.WM_SETREDRAW, New IntPtr(1), IntPtr.Zero)
-        Else
-            PauseRedraw.SendMessage(ctl.Handle, PauseRedraw.WM_SETREDRAW, IntPtr.Zero, IntPtr.Zero)
-        End If
+        ' WM_SETREDRAW (user32 SendMessageW) is not available under Mono, so drawing is not
+        ' suspended; the window handle is still created as before, and Dispose repaints.
+        Dim hwnd As IntPtr = ctl.Handle
     End Sub
 End Class
