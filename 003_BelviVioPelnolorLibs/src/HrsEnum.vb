@@ -21,8 +21,8 @@ Public Enum HMessage
     Inf = Active
     ''' <summary>操作の結果・受け付けられない操作の表示（Active）。</summary>
     Invalid = Active
-    ''' <summary>入力チェックのエラー表示（Active）。</summary>
-    Validation = Active
+    ''' <summary>入力チェックのエラー表示（Interrupt）。消すと下の階層のメッセージに戻ります。</summary>
+    Validation = Interrupt
     ''' <summary>画面のエラー表示（Active）。</summary>
     ERR = Active
     ''' <summary>例外などシステムのエラー表示（Active）。</summary>

@@ -76,4 +76,19 @@ Public NotInheritable Class FocusTool
     End Function
 #End Region ' SelectFirstErrorControl
 
+#Region "SelectNextByEnterKey"
+    ''' <summary>
+    ''' Enter で次の、Shift+Enter で前のコントロールへフォーカスを移します（IFocusNext.EnterKeyFocus 用）。
+    ''' </summary>
+    ''' <returns>フォーカスを移した場合 True</returns>
+    Friend Shared Function SelectNextByEnterKey(ByVal ctl As Control, ByVal keyData As Keys) As Boolean
+
+        If keyData <> Keys.Enter AndAlso keyData <> (Keys.Shift Or Keys.Enter) Then Return False
+        Dim container As Control = TryCast(ctl.GetContainerControl(), Control)
+        If container Is Nothing Then Return False
+        Return container.SelectNextControl(ctl, keyData = Keys.Enter, True, True, True)
+
+    End Function
+#End Region ' SelectNextByEnterKey
+
 End Class

@@ -73,8 +73,15 @@ Namespace Controls
             End Set
         End Property
 
+        ''' <summary>
+        ''' The image is drawn first, so Paint handlers draw over it.
+        ''' </summary>
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            DrawImage(e.Graphics)
             MyBase.OnPaint(e)
+        End Sub
+
+        Private Sub DrawImage(ByVal g As Graphics)
             If m_Image Is Nothing Then Return
 
             Dim area As New Rectangle(m_ImagePadding.Left, m_ImagePadding.Top,
@@ -95,7 +102,7 @@ Namespace Controls
             If (align And &HF0) <> 0 Then y += (area.Height - sz.Height) \ 2
             If (align And &HF00) <> 0 Then y += area.Height - sz.Height
 
-            e.Graphics.DrawImage(m_Image, New Rectangle(New Point(x, y), sz))
+            g.DrawImage(m_Image, New Rectangle(New Point(x, y), sz))
         End Sub
 
     End Class

@@ -9,6 +9,7 @@ Namespace Controls
         Inherits TextBoxEx
         Implements IPelnolorCtlDfcProvider
         Implements IPelnolorCtlContent
+        Implements IFocusNext
 
         Private WithEvents m_DfcController As New DfcController()
         Private m_DfcStdColors As New DfcStdColors()
@@ -17,6 +18,7 @@ Namespace Controls
         ''' TabStop was changed in between.
         ''' </summary>
         Private m_PrevTabStop As Boolean? = Nothing
+        Private m_EnterKeyFocus As Boolean = False
 
         Public Sub New()
             ' Matches the DefaultValue on BorderStyle below, so the designer serializes the
@@ -81,6 +83,22 @@ Namespace Controls
                 Return m_DfcController
             End Get
         End Property
+
+        <DefaultValue(False)>
+        <Description("Enter キーで次のコントロールへフォーカスを移すかどうかを示します。")>
+        Public Property EnterKeyFocus As Boolean Implements IFocusNext.EnterKeyFocus
+            Get
+                Return m_EnterKeyFocus
+            End Get
+            Set(ByVal value As Boolean)
+                m_EnterKeyFocus = value
+            End Set
+        End Property
+
+        Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+            If m_EnterKeyFocus AndAlso FocusTool.SelectNextByEnterKey(Me, keyData) Then Return True
+            Return MyBase.ProcessDialogKey(keyData)
+        End Function
 
         <DefaultValue(GetType(BorderStyle), "FixedSingle")>
         Public Shadows Property BorderStyle() As BorderStyle
