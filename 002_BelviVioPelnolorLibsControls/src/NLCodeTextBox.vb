@@ -11,6 +11,10 @@ Public Class NLCodeTextBox
     Implements INLCodeBoxDuo
 
     Private Const DEFAULT_CODE_LENGTH As Integer = 1
+    Private Const WM_KEYDOWN As Integer = &H100
+    Private Const WM_KEYUP As Integer = &H101
+    Private Const WM_CHAR As Integer = &H102
+    Private Const WM_LBUTTONDOWN As Integer = &H201
 
     Private Const TFF_TEXT As TextFormatFlags = TextFormatFlags.EndEllipsis Or TextFormatFlags.NoPrefix Or
                                                 TextFormatFlags.SingleLine Or TextFormatFlags.NoPadding Or
@@ -43,6 +47,7 @@ Public Class NLCodeTextBox
     Private m_ShowTextToolTips As Boolean = False
     ''' <summary>テキスト欄に表示する、一致コードのテキスト。</summary>
     Private m_TextString As String = ""
+    Private m_WasDroppedDown As Boolean = False
 
 #End Region
 
@@ -112,11 +117,26 @@ Public Class NLCodeTextBox
         End If
     End Sub
 
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        Select Case m.Msg
+            Case WM_LBUTTONDOWN
+                ' クリックでフォーカスが移ってリストが閉じる前の表示状態を覚えておく
+                m_WasDroppedDown = DroppedDown
+            Case WM_KEYDOWN, WM_KEYUP, WM_CHAR
+                ' 自身に送られたキー (DataGridView が編集開始時に転送するもの等) はコード入力欄へ渡す
+                Dim msg As Message = Message.Create(m_CodeBox.Handle, m.Msg, m.WParam, m.LParam)
+                m_CodeBox.WindowTarget.OnMessage(msg)
+                m.Result = msg.Result
+                Return
+        End Select
+        MyBase.WndProc(m)
+    End Sub
+
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
         MyBase.OnMouseDown(e)
         If e.Button <> MouseButtons.Left Then Return
         m_CodeBox.Focus()
-        If GetButtonRect().Contains(e.Location) Then DroppedDown = Not DroppedDown
+        If GetButtonRect().Contains(e.Location) Then DroppedDown = Not m_WasDroppedDown
     End Sub
 
     ''' <summary>一致コードのテキストを取得し直して再描画します。</summary>
