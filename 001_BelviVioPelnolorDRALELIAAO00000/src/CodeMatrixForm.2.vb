@@ -1,7 +1,6 @@
 Imports BelviVio.Pelnolor.Libs
 
 ' マーキークラスのテスト
-<System.ComponentModel.ToolboxItem(False)>
 Partial Class CodeMatrixForm
     Inherits BelviVio.Pelnolor.DRALELIA.AO00000.Controls.UserForm
 

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Datatableの拡張
 ''' </summary>
-Public Module Extension_DataOther
+Partial Public Module Extension_DataOther
 
     ''' <summary>
     ''' GetEnumerator(For Each EPをListで実現)

@@ -1,7 +1,7 @@
 Imports System.Runtime.CompilerServices
 Imports BelviVio.Pelnolor.Libs
 
-Public Module Extension_DataOther
+Partial Public Module Extension_DataOther
 
     ''' <summary>
     ''' Exposes the view's items as DataRowView so LINQ can be used on them.

@@ -19,14 +19,14 @@ Public Class FileOutputForm
         Me.Icon = My.Resources.icoActivityreports
         Me.Text = My.Application.Info.Title
 
-        EnumerateControls(Me).
+        CtlFunc.EnumerateControls(Me).
             ForEach(Sub(c)
                         c.SetEnterKeyFocus(True)
                     End Sub)
 
         ' Clears the design-time sample texts of every cell whose key starts with "$", so counts
         ' never set below don't show placeholder text.
-        dtpTdkdSummary.DtpClearAllKeyTexts("^\$")
+        CtlFunc.DtpClearAllKeyTexts(dtpTdkdSummary, "^\$")
 
         ' Must run before the filenames are built, since the name formats come from the system
         ' settings.
@@ -92,7 +92,7 @@ Public Class FileOutputForm
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
         Try
             ' The browser opens at the completed form of whatever is typed.
-            dlgFolder.SelectedPath = GetCompletePath(txtTdkdDataDir.Text)
+            dlgFolder.SelectedPath = IOFunc.GetCompletePath(txtTdkdDataDir.Text)
             If dlgFolder.ShowFolderBrowser(Me) = DialogResult.OK Then
                 txtTdkdDataDir.Text = dlgFolder.SelectedPath
             End If
@@ -118,8 +118,8 @@ Public Class FileOutputForm
             Dim fileDir = txtTdkdDataDir.Text
             ' Both paths are set before the overwrite prompt, so callers should read them only
             ' after an OK result.
-            m_TdkdDataPath = GetCompletePath(System.IO.Path.Combine(fileDir, m_TdkdDataFilename))
-            m_ReportPath = GetCompletePath(System.IO.Path.Combine(fileDir, m_ReportFilename))
+            m_TdkdDataPath = IOFunc.GetCompletePath(System.IO.Path.Combine(fileDir, m_TdkdDataFilename))
+            m_ReportPath = IOFunc.GetCompletePath(System.IO.Path.Combine(fileDir, m_ReportFilename))
 
             ' Only the data file is checked for an existing copy.
             If IO.File.Exists(m_TdkdDataPath) Then

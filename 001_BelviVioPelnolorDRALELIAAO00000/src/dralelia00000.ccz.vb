@@ -32,6 +32,9 @@ Public Enum TdkdControlCode As Byte
     Required
     Ignore
     [Except]
+    Normally = Required
+    IllegitimateException = [Except]
+    None = [Optional]
 End Enum
 
 ''' <summary>
@@ -42,4 +45,7 @@ Public Enum IdktCtlCD As Byte
     Required
     Ignore
     [Except]
+    Normally = Required
+    IllegitimateException = [Except]
+    None = [Optional]
 End Enum
