@@ -62,9 +62,9 @@ Public Class MaintenanceForm
                 Exit Sub
             End If
 
-            ' replaceFile:=True overwrites the existing user data file. The values are then
+            ' overwrite:=True overwrites the existing user data file. The values are then
             ' reloaded so the version cells show the new file.
-            PjData.CreateDUsr(replaceFile:=True)
+            PjData.CreateDUsr(overwrite:=True)
             Me.LoadValues()
             MsgBoxR.Show(Me.FindForm, MBStyle.Info_Msg, "ユーザーデータを初期化しました。")
 
