@@ -5,7 +5,7 @@ Partial Class CodeMatrixForm
     Inherits BelviVio.Pelnolor.DRALELIA.AO00000.Controls.UserForm
 
     Private Async Sub CodeMatrixForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Message.SetMessage(HMessage.Information, , String.Format("Marquee テスト中です({0}秒)・・・・・・", 15))
+        Message.SetMessage(HMessage.Information, HMessageInfo.Execution, String.Format("Marquee テスト中です({0}秒)・・・・・・", 15))
 
         ' If the control has no form, Fm is Nothing and the next line throws; a host other
         ' than FmMain throws InvalidCastException.
@@ -22,8 +22,12 @@ Partial Class CodeMatrixForm
         ' The marquee may already have been stopped during the wait.
         If Fm.Marquee.MarqueeEnabled Then Fm.Marquee.StopMarquee()
 
-        Message.SetMessage(HMessage.Information, , "終わり")
+        Message.SetMessage(HMessage.Information, HMessageInfo.Information, "終わり")
 
+    End Sub
+
+    Private Sub WaitFifteenSeconds()
+        Threading.Thread.Sleep(15000)
     End Sub
 
 End Class

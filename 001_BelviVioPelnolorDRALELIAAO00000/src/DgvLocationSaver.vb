@@ -9,6 +9,16 @@ Public Class DgvLocationSaver
     Private m_FirstDisplayedScrollingRowIndex As Integer
     Private m_FirstDisplayedScrollingColumnIndex As Integer
 
+    Public Sub New(dgv As DataGridView, escapeDgvEditMode As Boolean)
+        m_Dgv = dgv
+        If escapeDgvEditMode Then
+            dgv.EndEdit()
+        End If
+        m_CurrentCellAddress = dgv.CurrentCellAddress
+        m_FirstDisplayedScrollingRowIndex = dgv.FirstDisplayedScrollingRowIndex
+        m_FirstDisplayedScrollingColumnIndex = dgv.FirstDisplayedScrollingColumnIndex
+    End Sub
+
     ''' <summary>
     ''' Restores the saved scroll position and current cell, each clamped to the grid's current
     ''' size. An empty grid is left as it is, since any index would be out of range.

@@ -21,7 +21,7 @@ Public Class FileOutputForm
 
         CtlFunc.EnumerateControls(Me).
             ForEach(Sub(c)
-                        c.SetEnterKeyFocus(True)
+                        CtlFunc.SetEnterKeyFocus(c, True)
                     End Sub)
 
         ' Clears the design-time sample texts of every cell whose key starts with "$", so counts

@@ -4,7 +4,7 @@ Partial Public Class ListInputForm
 
 #Region "宣言(Component Designer)"
 
-    Private WithEvents _tdkdBindingSource As System.Windows.Forms.BindingSource
+    Private WithEvents _tdkdBindingSource_SCAFFOLD As System.Windows.Forms.BindingSource
     Private WithEvents mnuDataRow As System.Windows.Forms.ContextMenuStrip
     Private WithEvents zpDataRowEdit As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents zpDataRowCopy As System.Windows.Forms.ToolStripMenuItem

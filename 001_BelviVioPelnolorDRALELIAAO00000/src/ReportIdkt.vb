@@ -67,7 +67,7 @@ Public NotInheritable Class ReportIdkt
       DeleteSheets(reportPath)
       Using wbook As New XLWorkbook(reportPath, XLEventTracking.Disabled)
         Dim sheet As IXLWorksheet = wbook.Worksheet(1)
-        For Each data In cmd.AsEnumerable()
+        For Each data As Object() In cmd.AsEnumerable()
 
           ' Four members fit on a sheet. The fifth row moves to the next sheet and restarts the
           ' row offset.
