@@ -18,22 +18,8 @@ Partial Public Class ListInputForm
             Return False
         End Get
     End Property
-    Private Function CanPaste(ByRef unacceptable As String) As Boolean
-        Return False
-    End Function
-    Private Function DoPaste(ew As ErrorLogWriter) As Integer
-        Return 0
-    End Function
-    Private Function CreatePasteErrTitle() As String
-        Return ""
-    End Function
-    Private Function CreateImportErrTitle() As String
-        Return ""
-    End Function
     Private Sub CleanupException(ex As Exception, name As String)
         Throw ex
-    End Sub
-    Private Sub DeleteAllRows()
     End Sub
     Private Function DoCheck() As CheckResult
         Return CheckResult.Success

@@ -99,6 +99,8 @@ Public NotInheritable Class ShellFunc
 		Dim processInfo As ProcessStartInfo = New ProcessStartInfo(filePath) With {
 			.Verb = "open"
 		}
+		' Mono has no file association of its own: the desktop's xdg-open opens the file there.
+		If Environment.OSVersion.Platform = PlatformID.Unix Then processInfo = New ProcessStartInfo("xdg-open", ControlChars.Quote & filePath & ControlChars.Quote)
 		' Process.Start can return Nothing when no new process is started. A Using block over
 		' Nothing simply skips Dispose.
 		Using p As Process = Process.Start(processInfo)
