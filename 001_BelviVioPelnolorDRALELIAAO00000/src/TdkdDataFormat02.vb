@@ -89,7 +89,7 @@ Public Class TdkdDataFormat02
         Dim cols = xToRowValues(s_TdkdDataColumnNames).
             Select(Function(n) dt.Columns(n)).
             ToArray()
-        Dim src = CsvReader.Enumerate(filePath)
+        Dim src = CsvReader.Enumerate(filePath, SjisFunc.GetSjisEncoding())
         ' Throws before any row is inserted if the header is missing or its version does not
         ' match.
         Dim header = GetHeaderCore(src)
@@ -100,7 +100,7 @@ Public Class TdkdDataFormat02
     End Function
 
     Public Function GetHeader(filePath As String) As TdkdHeaderInfo Implements ITdkdDataFormat.GetHeader
-        Return Me.GetHeaderCore(CsvReader.Enumerate(filePath))
+        Return Me.GetHeaderCore(CsvReader.Enumerate(filePath, SjisFunc.GetSjisEncoding()))
     End Function
 
     Private Function GetHeaderCore(csvData_p As IEnumerable(Of IEnumerable(Of String))) As TdkdHeaderInfo
@@ -145,7 +145,7 @@ Public Class TdkdDataFormat02
     End Function
 
     Public Function GetSummary(filePath As String) As TdkdSummary Implements ITdkdDataFormat.GetSummary
-        Dim src = CsvReader.Enumerate(filePath)
+        Dim src = CsvReader.Enumerate(filePath, SjisFunc.GetSjisEncoding())
         ' Counts the record codes of body rows only; header rows at the top are skipped.
         Dim r = src.Select(Function(l) l.First()).SkipWhile(Function(rc) rc = TdkdHeaderInfo.RC_HEADER)
         Return New TdkdSummary(r)
