@@ -1,21 +1,83 @@
 Imports System.IO
-Imports System.Text
 Imports BelviVio.Pelnolor.Libs
+Imports BelviVio.Pelnolor.Libs.Controls
+Imports BelviVio.Pelnolor.Libs.UserContents
 Imports Xunit
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class LibsTests
 
+    ' CSV written in Shift-JIS reads back field for field, quotes and commas included; byte counts are Shift-JIS ones.
     <Fact>
     Public Sub CsvWrittenInShiftJisReadsBack()
-        Dim path = IO.Path.GetTempFileName()
-        Using w As New CsvWriter(path, SjisFunc.GetSjisEncoding())
+        Dim p = Path.GetTempFileName()
+        Using w As New CsvWriter(p, SjisFunc.GetSjisEncoding())
             w.WriteLine({"山田,太郎", "say ""hi""", "12"})
+            w.WriteLine({"ｶﾅ", "", "x"})
         End Using
-        Dim rows = CsvReader.Enumerate(path, SjisFunc.GetSjisEncoding()).Select(Function(r) r.ToArray()).ToArray()
-        Assert.Equal({"山田,太郎", "say ""hi""", "12"}, rows.Single())
+        Dim rows = CsvReader.Enumerate(p, SjisFunc.GetSjisEncoding()).Select(Function(r) r.ToArray()).ToArray()
+        Assert.Equal({"山田,太郎", "say ""hi""", "12"}, rows(0))
+        Assert.Equal({"ｶﾅ", "", "x"}, rows(1))
         Assert.Equal(6, SjisFunc.LenB("山田ab"))
+        Assert.Equal(4, SjisFunc.LenB("ｶﾅab"))
+    End Sub
+
+    ' Tab text written by TsvWriter reads back by TsvReader, quotes and line breaks inside values included.
+    <Fact>
+    Public Sub TsvWrittenReadsBack()
+        Dim p = Path.GetTempFileName()
+        Using w As New TsvWriter(p)
+            w.WriteLine({"say ""hi""" & vbCrLf & "next", "", "e"})
+            w.WriteLine({"f"})
+        End Using
+        Dim rows = TsvReader.Enumerate(p).Select(Function(r) r.ToArray()).ToArray()
+        Assert.Equal({"say ""hi""" & vbCrLf & "next", "", "e"}, rows(0))
+        Assert.Equal({"f"}, rows(1))
+    End Sub
+
+    ' The bar shows the highest level set; an interrupt is dropped by a later lower-level message, clearing goes back down.
+    <Fact>
+    Public Sub MessageBarShowsHighestLevel()
+        Using bar As New PelnolorMessageBar()
+            Dim c As New HMessageBarController(bar)
+            c.SetMessage(HMessage.Static, HMessageInfo.Information, "static")
+            c.SetMessage(HMessage.Interrupt, HMessageInfo.Execution, "busy")
+            Assert.Equal("busy", bar.Text)
+            c.SetMessage(HMessage.Active, HMessageInfo.Error, "failed")
+            Assert.Equal("failed", bar.Text)
+            c.ClearMessage(HMessage.Active)
+            Assert.Equal("static", bar.Text)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() c.SetMessage(CType(0, HMessage), HMessageInfo.None, "x"))
+        End Using
+    End Sub
+
+    Public Class Page
+        Inherits UfContent
+        Public Shared Log As New List(Of String)
+        Public Overrides Sub Showing()
+            Log.Add("showing:" & CStr(Argument))
+        End Sub
+        Protected Overrides Sub OnPreDispose(e As EventArgs)
+            Log.Add("unload")
+            MyBase.OnPreDispose(e)
+        End Sub
+    End Class
+
+    ' The owner panel shows a content with its argument and unloads it on request.
+    <Fact>
+    Public Sub OwnerPanelShowsAndUnloadsContent()
+        Page.Log.Clear()
+        Using f As New Form, panel As New UfOwnerPanel()
+            f.Controls.Add(panel)
+            f.Show()
+            Assert.True(panel.ShowContent(GetType(Page), False, False, "arg"))
+            Dim shown = panel.Controls.OfType(Of Page).Single()
+            Assert.True(shown.Visible)
+            Assert.True(panel.UnloadContentFromType(GetType(Page)))
+            Assert.True(shown.IsDisposed)
+            Assert.Equal({"showing:arg", "unload"}, Page.Log)
+        End Using
     End Sub
 
 End Class
