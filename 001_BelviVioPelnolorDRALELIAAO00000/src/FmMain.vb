@@ -40,7 +40,7 @@ Public Class FmMain
     Private Sub FmMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' The maintenance screen opens only when Ctrl, Shift and Alt are all held at the moment
         ' the form is first shown; any smaller combination takes the normal start-up path.
-        If (System.Windows.Forms.Control.ModifierKeys And (Keys.Shift Or Keys.Control Or Keys.Alt)) <> (Keys.Shift Or Keys.Control Or Keys.Alt) Then
+        If (WinApiFunc.GetModifierKeys() And (Keys.Shift Or Keys.Control Or Keys.Alt)) <> (Keys.Shift Or Keys.Control Or Keys.Alt) Then
             Try
                 m_Message.SetMessage(HMessage.S001, HMessageInfo.N_CNC, "開始しています...")
 
