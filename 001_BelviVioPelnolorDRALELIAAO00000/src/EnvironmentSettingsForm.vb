@@ -22,6 +22,25 @@ Public Class EnvironmentSettingsForm
     Private WithEvents m_TabManager As TabPanelManager
 #End Region
 
+#Region "コンストラクタ"
+
+    Public Sub New()
+        InitializeComponent()
+
+        ' タブと表示するコンテントの対応
+        m_TabManager = New TabPanelManager(tlpTabs)
+        tabJgyo.ContentType = GetType(JgyoInfoPage)
+        tabMtn.ContentType = GetType(EnvironmentSettingsForm2)
+        tabAbout.ContentType = GetType(AboutForm)
+        m_TabManager.InitializeTabs()
+
+        ' タブ送り
+        Me.ShortcutKeys.Add(Keys.Control Or Keys.Tab, AddressOf ITabSelector_SelectNextTab, Nothing)
+        Me.ShortcutKeys.Add(Keys.Control Or Keys.Shift Or Keys.Tab, AddressOf ITabSelector_SelectPrevTab, Nothing)
+    End Sub
+
+#End Region
+
 #Region "オーバーライド"
 
     Protected Overrides Sub ScaleControl(factor As SizeF, specified As BoundsSpecified)
@@ -30,7 +49,7 @@ Public Class EnvironmentSettingsForm
         PjFunc.ScaleToolStripButtons(tbStandard, factor, specified)
     End Sub
 
-    Private Sub UserForm_Load(sender As Object, e As EventArgs)
+    Private Sub UserForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         m_TabManager.SelectFirstTab()
         ' This snapshot is the data compared against the refreshed data when the report is
         ' written.
@@ -73,7 +92,7 @@ Public Class EnvironmentSettingsForm
     ''' <summary>
     ''' クリックされたTAB(タイトルエリア)に入力フォーカス(アクティブコントロール)を移動
     ''' </summary>
-    Private Sub tab_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub tab_MouseDown(sender As Object, e As MouseEventArgs) Handles tabJgyo.MouseDown, tabMtn.MouseDown, tabAbout.MouseDown
         m_TabManager.SetActiveTab(DirectCast(sender, Controls.TabPanel))
     End Sub
 
@@ -177,8 +196,6 @@ Public Class EnvironmentSettingsForm
                 '未入力チェック
                 Dim qAll = Function() pnlClient.Controls.OfType(Of IChildPage)()
                 Dim firstError As IChildPage = Nothing
-                ' These keep the values from the last page enumerated, because every page
-                ' overwrites them on each pass.
                 Dim jgyo_no = String.Empty  '画面上の事業所番号
                 Dim houjin_no = String.Empty '画面上の法人番号
                 For Each p In qAll()
@@ -189,11 +206,11 @@ Public Class EnvironmentSettingsForm
                         firstError = p
                     End If
 
-                    'コンテント上の事業所番号を取得
-                    jgyo_no = p.GetJgyoNo()
+                    'コンテント上の事業所番号を取得 (持たないページは空文字)
+                    If p.GetJgyoNo() <> "" Then jgyo_no = p.GetJgyoNo()
 
                     'コンテント上の法人番号を取得
-                    houjin_no = p.GetHoujinNo()
+                    If p.GetHoujinNo() <> "" Then houjin_no = p.GetHoujinNo()
 
                 Next
 

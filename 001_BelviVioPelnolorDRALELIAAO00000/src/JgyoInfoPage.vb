@@ -371,8 +371,7 @@ Partial Public Class JgyoInfoPage
             '同じ情報をコピー
             txtKetteiSoufuPostalCode.Text = txtPostalCode.Text
             txtKetteiSoufuAddrKj.Text = txtAddrKj.Text
-            ' The name is copied from txtSimeiKj.
-            txtKetteiSoufuNameKj.Text = txtSimeiKj.Text
+            txtKetteiSoufuNameKj.Text = txtJgyoNameKj.Text
 
         Else
             ' チェックを外した場合
