@@ -11,6 +11,11 @@ Namespace Controls
 
         Private m_AutoScrollControlIntoView As Boolean = False
 
+        Public Sub New()
+            ' 内容がはみ出す場合はスクロールします（AutoScrollControlIntoView はスクロール時の動作を決めます）。
+            Me.AutoScroll = True
+        End Sub
+
         ''' <summary>アクティブになった子コントロールが表示されるよう自動スクロールするかどうか。</summary>
         <Category("Behavior")>
         <DefaultValue(False)>
