@@ -520,7 +520,7 @@ Partial Class IndividualInputForm
     Friend WithEvents txtEmail As BelviVio.Pelnolor.Libs.Controls.PelnolorMaxBytesTextBox
     Private WithEvents lblBottomBorder_l As BelviVio.Pelnolor.Libs.Controls.BorderLabel
     Private WithEvents tbStandard As BelviVio.Pelnolor.Libs.Controls.ToolStripEx
-    Private WithEvents btnStdBack As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnStdBack As System.Windows.Forms.ToolStripButton
     Private WithEvents btnStdZ00 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btnStdRegist As System.Windows.Forms.ToolStripButton
     Private WithEvents btnStdZ90 As System.Windows.Forms.ToolStripSeparator
