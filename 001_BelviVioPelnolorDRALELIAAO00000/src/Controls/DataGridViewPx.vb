@@ -44,6 +44,13 @@ Namespace Controls
 
 #Region "内部フィールド"
 
+        ' ＜Mono のバインド新規行対策＞ (.NET にはこのフィールドは無く、対策は働かない)
+        Private Shared ReadOnly s_NewRowEditingField As Reflection.FieldInfo =
+            GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Private m_UserAddingRow As Boolean
+        Private m_RepairPosted As Boolean
+        Private m_BindingSource As BindingSource
+
         ' ＜最適化系＞
 
         ' CellValidating イベントが発生する必要があるか
@@ -404,8 +411,58 @@ Namespace Controls
                 SetSelectedRowCore(rowIndex, True)
             End If
 
+            ' Mono はバインド時、新規行で AddNew した行を離れても新規行編集中のフラグを戻さず、
+            ' 次の新規行で AddNew しないため、新規行へ入る前に戻す (.NET にはこのフィールドは無い)
+            If Me.IsNewRowIndex_Lgt(rowIndex) AndAlso Not Me.IsNewRowIndex_Lgt(pt.Y) AndAlso Not m_UserAddingRow AndAlso s_NewRowEditingField IsNot Nothing Then
+                s_NewRowEditingField.SetValue(Me, False)
+            End If
+
             Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
         End Function
+
+        Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            ' Mono はここで AddNew し、その位置変更で再び新規行へ入る
+            m_UserAddingRow = True
+            Try
+                MyBase.OnUserAddedRow(e)
+            Finally
+                m_UserAddingRow = False
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Mono は新規行で AddNew を重ねて空の行を確定させ、DataView の二度の ItemAdded で行を二重に表示するため、
+        ''' 入力の処理が終わった後に空の追加行を取り除き、行を表示し直す。
+        ''' </summary>
+        Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
+            MyBase.OnDataSourceChanged(e)
+            If s_NewRowEditingField Is Nothing Then Return
+            If m_BindingSource IsNot Nothing Then RemoveHandler m_BindingSource.ListChanged, AddressOf BindingSource_ListChanged
+            m_BindingSource = TryCast(DataSource, BindingSource)
+            If m_BindingSource IsNot Nothing Then AddHandler m_BindingSource.ListChanged, AddressOf BindingSource_ListChanged
+        End Sub
+
+        Private Sub BindingSource_ListChanged(sender As Object, e As ListChangedEventArgs)
+            If e.ListChangedType = ListChangedType.ItemAdded AndAlso Not m_RepairPosted AndAlso IsHandleCreated Then
+                m_RepairPosted = True
+                BeginInvoke(New MethodInvoker(AddressOf RepairBoundRows))
+            End If
+        End Sub
+
+        Private Sub RepairBoundRows()
+            m_RepairPosted = False
+            Dim bs = m_BindingSource
+            If bs Is Nothing Then Return
+            Dim dv = bs.InternalDataView()
+            Dim tbl = dv.Table
+            Dim current = TryCast(bs.Current, DataRowView)
+            For Each row In tbl.Rows.Cast(Of DataRow)().Where(
+                Function(r) r.RowState = DataRowState.Added AndAlso (current Is Nothing OrElse r IsNot current.Row) AndAlso
+                    tbl.Columns.Cast(Of DataColumn)().All(Function(c) tbl.PrimaryKey.Contains(c) OrElse r(c).Equals(c.DefaultValue))).ToArray()
+                row.Delete()
+            Next
+            If Me.RowCount <> dv.Count + If(Me.NewRowIndex >= 0, 1, 0) Then bs.ResetBindings(False)
+        End Sub
 
 #End Region
 

@@ -121,8 +121,8 @@ Namespace Controls
             formattedValueTypeConverter As TypeConverter,
             context As DataGridViewDataErrorContexts) As Object
 
-            ' A DBNull value gives an empty code.
-            Dim code = value.ToString()
+            ' A DBNull value, or Nothing (Mono paints the new row with no value), gives an empty code.
+            Dim code = Convert.ToString(value)
 
             Dim col = DirectCast(Me.OwningColumn, DgvCodeTextBoxColumnPx)
 

@@ -133,7 +133,8 @@ Namespace Controls
             ' selection colors.
             BackColor = dgvCellStyle.SelectionBackColor
             ForeColor = dgvCellStyle.SelectionForeColor
-            Location = New System.Drawing.Point(-1, -1)
+            ' 編集パネルの中でだけ左上へ寄せる (Mono は編集パネルが無くグリッドに直接置き、位置決めの後にここを呼ぶ)
+            If Parent IsNot EditingControlDataGridView Then Location = New System.Drawing.Point(-1, -1)
 
         End Sub
 

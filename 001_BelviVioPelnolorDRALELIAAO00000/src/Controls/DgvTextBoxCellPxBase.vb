@@ -70,6 +70,24 @@ Namespace Controls
         End Property
 
         ''' <summary>
+        ''' Mono の DataGridViewTextBoxCell は編集コントロールを自身のテキストボックスに差し替えるため、
+        ''' Mono では EditType の編集コントロールのまま、テキストボックスの設定だけを行います。
+        ''' </summary>
+        Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+            If Type.GetType("Mono.Runtime") Is Nothing Then
+                MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+                Return
+            End If
+
+            Dim tb = TryCast(Me.DataGridView.EditingControl, TextBox)
+            If tb IsNot Nothing Then
+                tb.BorderStyle = BorderStyle.None
+                tb.MaxLength = Me.MaxInputLength
+                tb.Text = If(TryCast(initialFormattedValue, String), "")
+            End If
+        End Sub
+
+        ''' <summary>
         ''' エラーアイコンの描画矩形を取得します。
         ''' </summary>
         ''' <param name="g">描画に使う Graphics</param>
