@@ -4,7 +4,6 @@ Partial Public Class ListInputForm
 
 #Region "宣言(Component Designer)"
 
-    Private WithEvents _tdkdBindingSource_SCAFFOLD As System.Windows.Forms.BindingSource
     Private WithEvents mnuDataRow As System.Windows.Forms.ContextMenuStrip
     Private WithEvents zpDataRowEdit As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents zpDataRowCopy As System.Windows.Forms.ToolStripMenuItem
@@ -78,16 +77,16 @@ Partial Public Class ListInputForm
 
 #Region "イベント・ハンドラ(UserForm)"
 
-    Private Sub UserForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UserForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         _tdkdTable = PjData.Usr.T_TDKD
-        _tdkdBindingSource.DataSource = PjData.Usr.DvTDKD
+        bsTdkd.DataSource = PjData.Usr.DvTDKD
         ' Sorting on rowid shows records in the table's row order, whatever order the shared
         ' view has.
-        _tdkdBindingSource.Sort = "rowid"
+        bsTdkd.Sort = "rowid"
         ' The grid is bound only after the source and sort are set, so it binds to the sorted
         ' view once.
-        dgvData.DataSource = _tdkdBindingSource
+        dgvData.DataSource = bsTdkd
         Call AutoResizeColumns(True)
 
         ' The screen always opens on the first tab.
@@ -102,7 +101,7 @@ Partial Public Class ListInputForm
         PjData.Usr.DvTDKD.RowFilter = ""
         ' The grid is unbound first so it is not bound to a source that is being emptied.
         dgvData.DataSource = Nothing
-        _tdkdBindingSource.DataSource = Nothing
+        bsTdkd.DataSource = Nothing
         _tdkdTable = Nothing
 
         MyBase.OnPreDispose(e)

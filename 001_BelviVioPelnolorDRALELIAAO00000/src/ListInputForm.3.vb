@@ -513,7 +513,7 @@ Partial Public Class ListInputForm
 
 #Region "行操作/検索"
 
-    Private Sub btnStdEdit_Click(sender As Object, e As EventArgs) Handles btnStdEdit.Click
+    Private Sub btnStdEdit_Click(sender As Object, e As EventArgs) Handles btnStdEdit.Click, zpDataRowEdit.Click, zpDataRowNewEdit.Click
 
         Try
 

@@ -32,12 +32,6 @@ Partial Public Class ListInputForm
     'Windows フォーム デザイナで必要です。
     Private components As System.ComponentModel.IContainer
 
-    ''' <summary>
-    ''' WithEvents lets Handles clauses in this class bind to the events of these controls and
-    ''' components.
-    ''' </summary>
-    Friend WithEvents tdkdBindingSource As System.Windows.Forms.BindingSource
-
 #Region "定数"
 
     ''' <summary>
