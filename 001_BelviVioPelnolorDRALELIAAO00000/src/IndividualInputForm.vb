@@ -84,7 +84,9 @@ Public Class IndividualInputForm
         MyBase.Showing()
 
         m_LastRowID = CType(Argument, Long?)
-        ShowRow(If(m_LastRowID.HasValue, PjData.Usr.T_TDKD.Rows.Find(m_LastRowID.Value), NewTdkdRow()))
+        ' rowid がない、または行が見つからない場合は新しい行を追加します．
+        Dim row As DataRow = If(m_LastRowID.HasValue, PjData.Usr.T_TDKD.Rows.Find(m_LastRowID.Value), Nothing)
+        ShowRow(If(row, NewTdkdRow()))
     End Sub
 
     Public Overrides Sub Closing()
