@@ -26,11 +26,12 @@ Public Class PauseBinding
         If Not m_IsDisposed Then
             If disposing Then
                 ' Events are re-enabled before ResetBindings so the reset notifies bound controls.
-                ' False refreshes values only, not the schema.
+                ' False refreshes values only, not the schema. The reset comes before the position,
+                ' so that a position past rows removed meanwhile is not read (Mono throws there).
                 m_BindingSource.RaiseListChangedEvents = True
                 m_BindingSource.ResumeBinding()
-                m_BindingSource.Position = m_OriginalPosition
                 m_BindingSource.ResetBindings(False)
+                m_BindingSource.Position = m_OriginalPosition
             End If
         End If
         m_IsDisposed = True
