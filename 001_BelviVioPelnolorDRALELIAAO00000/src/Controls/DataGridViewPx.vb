@@ -181,6 +181,10 @@ Namespace Controls
             ' focus, so both routes share ProcessKey.
             If ProcessKey(keyData) Then Return True
 
+            ' Mono は編集コントロールに問わずにキーを処理するため、編集コントロールが使うキーはここで渡す
+            Dim ec = TryCast(Me.EditingControl, IDataGridViewEditingControl)
+            If ec IsNot Nothing AndAlso ec.EditingControlWantsInputKey(keyData, False) Then Return False
+
             Return MyBase.ProcessDialogKey(keyData)
         End Function
 
@@ -243,6 +247,13 @@ Namespace Controls
                 Case Else
                     Return False
             End Select
+        End Function
+
+        Public Overrides Function BeginEdit(selectAll As Boolean) As Boolean
+            Dim ret = MyBase.BeginEdit(selectAll)
+            ' Mono は編集を始めても編集コントロールにフォーカスを移さない
+            If ret AndAlso Me.Focused AndAlso Me.EditingControl IsNot Nothing Then Me.EditingControl.Focus()
+            Return ret
         End Function
 
         ''' <summary>ユーザーがTabキーを押した時の処理を行います。</summary>
