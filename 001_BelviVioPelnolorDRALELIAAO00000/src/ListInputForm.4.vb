@@ -10,7 +10,8 @@ Partial Public Class ListInputForm
         ' この呼び出しはデザイナで必要です。
         InitializeComponent()
 
-        UPlayControlEnabled = New Usable(Sub() tbStandard.Enabled = False, Sub() tbStandard.Enabled = True)
+        ' 処理中はタブと検索条件を操作させない (ツールバーのボタンは HoldToolStripItem で押せなくする)
+        UPlayControlEnabled = New Usable(Sub() pnlConsoleArea.Enabled = False, Sub() pnlConsoleArea.Enabled = True)
         UPlayAutoResizeColumns = New Usable(Nothing, Sub() AutoResizeColumns(False))
         UPlayMoveLast = New Usable(Nothing, Sub() MoveLast(False))
 
