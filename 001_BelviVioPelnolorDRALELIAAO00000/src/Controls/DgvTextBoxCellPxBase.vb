@@ -88,6 +88,14 @@ Namespace Controls
         End Sub
 
         ''' <summary>
+        ''' Mono は編集を終えるたびに値を書き戻すため、表示上同じ値は書き戻さない (行を変更扱いにしない)。
+        ''' </summary>
+        Protected Overrides Function SetValue(ByVal rowIndex As Integer, ByVal value As Object) As Boolean
+            If Convert.ToString(Me.GetValue(rowIndex)) = Convert.ToString(value) Then Return True
+            Return MyBase.SetValue(rowIndex, value)
+        End Function
+
+        ''' <summary>
         ''' エラーアイコンの描画矩形を取得します。
         ''' </summary>
         ''' <param name="g">描画に使う Graphics</param>
