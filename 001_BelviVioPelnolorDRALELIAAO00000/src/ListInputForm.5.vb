@@ -21,10 +21,8 @@ Partial Public Class ListInputForm
     ''' <returns>追加した行数</returns>
     Private Function DoPaste(ew As ErrorLogWriter) As Integer
         Dim dataObj = Clipboard.GetDataObject()
-        Dim cols = dgvData.Columns.Cast(Of DataGridViewColumn)().
-            Where(Function(c) c.Visible).
-            OrderBy(Function(c) c.DisplayIndex).
-            Select(Function(c) _tdkdTable.Columns(c.DataPropertyName))
+        ' コピー (CopyRows) と同じ列の並び
+        Dim cols = dgvData.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) _tdkdTable.Columns(c.DataPropertyName))
         Return TdkdIO.InsertTdkdData(cols, GetPasteFormat(dataObj).ToLines(dataObj), ew)
     End Function
 
