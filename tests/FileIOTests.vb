@@ -100,4 +100,29 @@ Public Class FileIOTests
         End Using
     End Sub
 
+    Private Shared Function Find(fm As Form, name As String) As Control
+        Dim limit = Now.AddSeconds(10)
+        Do While fm.Controls.Find(name, True).Length = 0 AndAlso Now < limit
+            Application.DoEvents()
+        Loop
+        Return fm.Controls.Find(name, True).First()
+    End Function
+
+    <Fact>
+    Public Sub PasteFromTheListScreenAddsTwoLines()
+        OpenData()
+        Clipboard.SetText("31" & vbTab & vbTab & "1000000003" & vbTab & "ｻﾄｳ" & vbCrLf &
+                          "32" & vbTab & vbTab & "1000000004" & vbTab & "ﾀｶﾊｼ" & vbCrLf)
+        MsgBoxR.Caption = "DRALELIA"
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm As New FmMain()
+            fm.Show()
+            AddHandler answer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.DialogResult = DialogResult.OK)
+            answer.Start()
+            DirectCast(Find(fm, "btnUf200"), Button).PerformClick()
+            DirectCast(Find(fm, "tbStandard"), ToolStrip).Items("btnStdPaste").PerformClick()
+        End Using
+        Assert.Equal({"1000000003", "1000000004"}, PjData.Usr.T_TDKD.AsCurrentRows().Select(Function(r) r("knyu_no").ToString()))
+        Assert.Equal("ﾀｶﾊｼ", PjData.Usr.T_TDKD.AsCurrentRows().Last()("simei_kn"))
+    End Sub
+
 End Class
