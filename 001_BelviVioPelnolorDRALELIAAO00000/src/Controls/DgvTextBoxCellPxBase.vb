@@ -88,10 +88,11 @@ Namespace Controls
         End Sub
 
         ''' <summary>
-        ''' Mono は編集を終えるたびに値を書き戻すため、表示上同じ値は書き戻さない (行を変更扱いにしない)。
+        ''' Mono は編集を終えるたびに値を書き戻すため、追加中でない行では表示上同じ値は書き戻さない (行を変更扱いにしない)。
         ''' </summary>
         Protected Overrides Function SetValue(ByVal rowIndex As Integer, ByVal value As Object) As Boolean
-            If Convert.ToString(Me.GetValue(rowIndex)) = Convert.ToString(value) Then Return True
+            Dim drv = TryCast(Me.DataGridView.Rows(rowIndex).DataBoundItem, DataRowView)
+            If drv IsNot Nothing AndAlso Not drv.IsNew AndAlso Convert.ToString(Me.GetValue(rowIndex)) = Convert.ToString(value) Then Return True
             Return MyBase.SetValue(rowIndex, value)
         End Function
 
