@@ -70,7 +70,9 @@ Public Class NLCodeBoxMouseFilter
 
                 ' The wheel message is sent to the list, and True is returned so the control under
                 ' the cursor does not also scroll.
-                m.Result = SendMessage(NLCodeBox.SharedDropDownList.Handle, m.Msg, m.WParam, m.LParam)
+                Dim listMsg = Message.Create(NLCodeBox.SharedDropDownList.Handle, m.Msg, m.WParam, m.LParam)
+                NLCodeBox.SharedDropDownList.WindowTarget.OnMessage(listMsg)
+                m.Result = listMsg.Result
                 Return True
 
             Case Else
@@ -115,9 +117,5 @@ Public Class NLCodeBoxMouseFilter
         Loop While ctlChild IsNot Nothing
 
         Return ctl
-    End Function
-
-    <DllImport("user32.dll", EntryPoint:="SendMessageW", ExactSpelling:=True, CharSet:=CharSet.Unicode)>
-    Private Shared Function SendMessage(ByVal hwnd As IntPtr, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     End Function
 End Class
