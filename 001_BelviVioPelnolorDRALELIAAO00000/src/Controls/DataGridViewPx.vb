@@ -47,6 +47,8 @@ Namespace Controls
         ' ＜Mono のバインド新規行対策＞ (.NET にはこのフィールドは無く、対策は働かない)
         Private Shared ReadOnly s_NewRowEditingField As Reflection.FieldInfo =
             GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Private Shared ReadOnly s_CurrentCellField As Reflection.FieldInfo =
+            GetType(DataGridView).GetField("currentCell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Private m_UserAddingRow As Boolean
         Private m_RepairPosted As Boolean
         Private m_BindingSource As BindingSource
@@ -422,6 +424,18 @@ Namespace Controls
                 SetSelectedRowCore(rowIndex, True)
             End If
 
+            ' Mono は行を作り直しても元の現在のセルを残すため、それを離れる処理で落ちないよう外す
+            Dim staleCell = If(s_CurrentCellField Is Nothing, Nothing, TryCast(s_CurrentCellField.GetValue(Me), DataGridViewCell))
+            If staleCell IsNot Nothing AndAlso (staleCell.ColumnIndex < 0 OrElse staleCell.RowIndex < 0 OrElse staleCell.RowIndex >= Me.RowCount) Then
+                s_CurrentCellField.SetValue(Me, Nothing)
+            End If
+
+            ' Mono は一覧の作り直しの途中にも新規行へ移って AddNew し、行の数が合わずに落ちるため、その間は移らない
+            If s_NewRowEditingField IsNot Nothing AndAlso Not m_UserAddingRow AndAlso m_BindingSource IsNot Nothing AndAlso
+               Me.IsNewRowIndex_Lgt(rowIndex) AndAlso rowIndex <> m_BindingSource.Count Then
+                Return False
+            End If
+
             ' Mono はバインド時、新規行で AddNew した行を離れても新規行編集中のフラグを戻さず、
             ' 次の新規行で AddNew しないため、新規行へ入る前に戻す (.NET にはこのフィールドは無い)
             If Me.IsNewRowIndex_Lgt(rowIndex) AndAlso Not Me.IsNewRowIndex_Lgt(pt.Y) AndAlso Not m_UserAddingRow AndAlso s_NewRowEditingField IsNot Nothing Then
@@ -448,6 +462,8 @@ Namespace Controls
         Protected Overrides Sub OnDataSourceChanged(e As EventArgs)
             MyBase.OnDataSourceChanged(e)
             If s_NewRowEditingField Is Nothing Then Return
+            ' Mono は結び付けの途中、新規行を作る前に編集を始め、最後の行を新規行として空の値で編集させるため、値を読み直す
+            If Me.IsCurrentCellInEditMode Then Me.RefreshEdit()
             If m_BindingSource IsNot Nothing Then RemoveHandler m_BindingSource.ListChanged, AddressOf BindingSource_ListChanged
             m_BindingSource = TryCast(DataSource, BindingSource)
             If m_BindingSource IsNot Nothing Then AddHandler m_BindingSource.ListChanged, AddressOf BindingSource_ListChanged
