@@ -220,7 +220,8 @@ Namespace Controls
                 ctl.DataView = Nothing
             End If
 
-            MyBase.DetachEditingControl()
+            ' Mono は、グリッドから外れたセルにも編集の終了を伝えることがある
+            If Me.DataGridView IsNot Nothing Then MyBase.DetachEditingControl()
         End Sub
 
         <DebuggerStepThrough()> _
