@@ -1,0 +1,152 @@
+Imports System.IO
+Imports BelviVio.Pelnolor.DRALELIA.AO00000
+Imports BelviVio.Pelnolor.DRALELIA.AO00000.Controls
+Imports BelviVio.Pelnolor.Libs
+Imports Xunit
+
+Public Class ListInputTests
+
+    Private Shared ReadOnly Cols As String() = {"n1_idou_jiyu", "n2_idou_jiyu", "knyu_no", "simei_kn", "simei_kj", "birth_ymd", "sex", "kiso_nen_no", "idou_ymd", "n1_base_kyuyo"}
+
+    ''' <summary>届書 1100 (新規取得) の必須項目がそろった行</summary>
+    Private Shared Function Person(knyuNo As Long, Optional simeiKj As Object = "山田　太郎", Optional n1 As String = "11") As Object()
+        Return {n1, "", knyuNo, "ﾔﾏﾀﾞ ﾀﾛｳ", simeiKj, 19800101, "5", "1234567890", 20240401, 250000}
+    End Function
+
+    Private Shared Sub SetRow(row As DataRow, values As Object())
+        For i = 0 To Cols.Length - 1
+            row(Cols(i)) = values(i)
+        Next
+    End Sub
+
+    Private Shared Function Find(fm As Form, name As String) As Control
+        Dim limit = Now.AddSeconds(10)
+        Do While fm.Controls.Find(name, True).Length = 0 AndAlso Now < limit
+            Application.DoEvents()
+        Loop
+        Return fm.Controls.Find(name, True).First()
+    End Function
+
+    ''' <summary>事業所を登録し、行を登録済みにしてから、プログラムの開始 (メニュー) から一覧入力を開く。確認には OK で答える</summary>
+    Private Shared Function OpenList(answer As Windows.Forms.Timer, ParamArray rows As Object()()) As FmMain
+        PjData.OpenDSys()
+        PjData.CreateDUsr(True)
+        DataTableHelpers.TKeyValue.SetValue(PjData.Usr.T_PROP, UserDataDb.Consts.SEC_JGYO, UserDataDb.Consts.KEY_JgyoNo, "1234567")
+        PjData.Usr.UpdateProp()
+        PjData.Usr.FillTdkd()
+        For Each values In rows
+            Dim row = PjData.Usr.T_TDKD.NewRow()
+            SetRow(row, values)
+            PjData.Usr.T_TDKD.Rows.Add(row)
+        Next
+        PjData.Usr.UpdateTdkd()
+        PjData.MenuFirstShown = True
+        MsgBoxR.Caption = "DRALELIA"
+        Dim fm As New FmMain()
+        fm.Show()
+        Dim limit = Now.AddSeconds(10)
+        Do While PjData.MenuFirstShown AndAlso Now < limit
+            Application.DoEvents()
+        Loop
+        DirectCast(Find(fm, "btnUf200"), Button).PerformClick()
+        AddHandler answer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.DialogResult = DialogResult.OK)
+        answer.Start()
+        Return fm
+    End Function
+
+    Private Shared Function Grid(fm As Form) As DataGridViewPx
+        Return DirectCast(Find(fm, "dgvData"), DataGridViewPx)
+    End Function
+
+    Private Shared Sub Click(fm As Form, button As String)
+        DirectCast(Find(fm, "tbStandard"), ToolStrip).Items(button).PerformClick()
+    End Sub
+
+    Private Shared Function Reload() As DataRow()
+        PjData.Usr.FillTdkd()
+        Return PjData.Usr.T_TDKD.Rows.Cast(Of DataRow)().ToArray()
+    End Function
+
+    ' J6: a row added to the list's data and a change are registered and read back.
+    <Fact>
+    Public Sub EnteredRowsAreRegisteredAndReadBack()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
+            Dim tbl = PjData.Usr.T_TDKD
+            Dim added = tbl.NewRow()
+            SetRow(added, Person(1000000002))
+            tbl.Rows.Add(added)
+            tbl.Rows(0)("n1_base_kyuyo") = 300000
+            Click(fm, "btnStdRegist")
+            Assert.False(DsFunc.GetHasChanges(PjData.Usr.T_TDKD))
+        End Using
+        Dim rows = Reload()
+        Assert.Equal({1000000001L, 1000000002L}, rows.Select(Function(r) r.Field(Of Long)("knyu_no")))
+        Assert.Equal(300000, rows(0)("n1_base_kyuyo"))
+    End Sub
+
+    ' J6: the check marks a missing required name and a reason the matrix refuses, moves to the first error, and registration is refused.
+    <Fact>
+    Public Sub CheckMarksBadRowsAndRegistrationIsRefused()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100},
+              fm = OpenList(answer, Person(1000000001), Person(1000000002, DBNull.Value), Person(1000000003, n1:="12"))
+            Dim dgv = Grid(fm)
+            Click(fm, "btnStdCheck")
+            Dim rows = PjData.Usr.T_TDKD.Rows
+            Assert.False(rows(0).HasErrors)
+            Assert.Equal("必須項目が入力されていません。", rows(1).GetColumnError("simei_kj"))
+            Assert.Equal("コード表外の値が入力されています。", rows(2).GetColumnError("n1_idou_jiyu"))
+            Assert.Equal("simei_kj", dgv.CurrentCell.OwningColumn.DataPropertyName)
+            Assert.Equal(1, dgv.CurrentCell.RowIndex)
+
+            rows(0)("n1_base_kyuyo") = 300000
+            Click(fm, "btnStdRegist")
+            Assert.True(DsFunc.GetHasChanges(PjData.Usr.T_TDKD))
+        End Using
+        Assert.Equal(250000, Reload()(0)("n1_base_kyuyo"))
+    End Sub
+
+    ' J6: a deleted row is registered as deleted; undo brings back what was changed and not registered.
+    <Fact>
+    Public Sub DeleteIsRegisteredAndUndoRestores()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001), Person(1000000002))
+            Dim dgv = Grid(fm)
+            dgv.Rows(0).Selected = True
+            dgv.ContextMenuStrip.Items("zpDataRowDelete").PerformClick()
+            Assert.Equal(1, DirectCast(dgv.DataSource, BindingSource).Count)
+            Click(fm, "btnStdRegist")
+            PjData.Usr.T_TDKD.Rows(0)("n1_base_kyuyo") = 300000
+            Click(fm, "btnStdUndo")
+            Assert.False(DsFunc.GetHasChanges(PjData.Usr.T_TDKD))
+            Assert.Equal(250000, PjData.Usr.T_TDKD.Rows(0)("n1_base_kyuyo"))
+        End Using
+        Assert.Equal({1000000002L}, Reload().Select(Function(r) r.Field(Of Long)("knyu_no")))
+    End Sub
+
+    ' J10: the selected rows go to the clipboard as tab text and as Shift-JIS CSV, in the grid's column order.
+    <Fact>
+    Public Sub CopyPutsSelectedRowsAsTabTextAndShiftJisCsv()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001), Person(1000000002, "鈴木　花子"))
+            Dim dgv = Grid(fm)
+            dgv.Rows(1).Selected = True
+            dgv.ContextMenuStrip.Items("zpDataRowCopy").PerformClick()
+            Dim line = "11" & vbTab & vbTab & "1000000002" & vbTab & "ﾔﾏﾀﾞ ﾀﾛｳ" & vbTab & "鈴木　花子" & vbTab & "19800101" & vbTab & "5" & vbTab &
+                       "1234567890" & vbTab & "20240401" & vbTab & "250000" & New String(CChar(vbTab), 6)
+            Dim data = Clipboard.GetDataObject()
+            Assert.Equal(line, data.GetData(DataFormats.UnicodeText).ToString())
+            Dim csv = DirectCast(data.GetData(DataFormats.CommaSeparatedValue), MemoryStream).ToArray()
+            Assert.Equal(line.Replace(vbTab, ","), SjisFunc.GetSjisEncoding().GetString(csv).TrimEnd())
+        End Using
+    End Sub
+
+    ' J12: the list's (テスト) button opens the test screen, whose Copy Matrix puts the reason matrix on the clipboard.
+    <Fact>
+    Public Sub TestButtonOpensTheTestScreen()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer)
+            Click(fm, "btnStdTest")
+            Assert.Equal("テスト", DirectCast(Find(fm, "CodeMatrixForm"), CodeMatrixForm).ContentName)
+            DirectCast(Find(fm, "btnCopyMtrx"), Button).PerformClick()
+            Assert.StartsWith("N1|N2" & vbTab & "SP" & vbTab & "11", Clipboard.GetText())
+        End Using
+    End Sub
+
+End Class
