@@ -40,6 +40,8 @@ Partial Public Class ListInputForm
             AddHandler t.MouseDown, AddressOf tab_MouseDown
         Next
         m_TabManager.InitializeTabs()
+        ShortcutKeys.Add(Keys.Control Or Keys.Tab, AddressOf SelectNextTab, Nothing)
+        ShortcutKeys.Add(Keys.Control Or Keys.Shift Or Keys.Tab, AddressOf SelectPrevTab, Nothing)
 
         ' コード列のコード表
         colN1IdouJiyu.DataView = PjData.Sys.NewCodeView(SystemDataStore.Consts.VC_IDOU_JIYU_N1)
