@@ -425,7 +425,7 @@ Namespace Controls
             End If
 
             ' Mono は行を作り直しても元の現在のセルを残すため、それを離れる処理で落ちないよう外す
-            Dim staleCell = If(s_CurrentCellField Is Nothing, Nothing, TryCast(s_CurrentCellField.GetValue(Me), DataGridViewCell))
+            Dim staleCell = If(s_NewRowEditingField Is Nothing OrElse s_CurrentCellField Is Nothing, Nothing, TryCast(s_CurrentCellField.GetValue(Me), DataGridViewCell))
             If staleCell IsNot Nothing AndAlso (staleCell.ColumnIndex < 0 OrElse staleCell.RowIndex < 0 OrElse staleCell.RowIndex >= Me.RowCount) Then
                 s_CurrentCellField.SetValue(Me, Nothing)
             End If
