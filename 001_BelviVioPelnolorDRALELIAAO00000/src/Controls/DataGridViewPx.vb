@@ -489,12 +489,26 @@ Namespace Controls
             Dim dv = bs.InternalDataView()
             Dim tbl = dv.Table
             Dim current = TryCast(bs.Current, DataRowView)
-            For Each row In tbl.Rows.Cast(Of DataRow)().Where(
-                Function(r) r.RowState = DataRowState.Added AndAlso (current Is Nothing OrElse r IsNot current.Row) AndAlso
-                    tbl.Columns.Cast(Of DataColumn)().All(Function(c) tbl.PrimaryKey.Contains(c) OrElse r(c).Equals(c.DefaultValue))).ToArray()
+            For Each row In tbl.Rows.Cast(Of DataRow)().Where(Function(r) IsBlankAddedRow(r) AndAlso (current Is Nothing OrElse r IsNot current.Row)).ToArray()
                 row.Delete()
             Next
             If Me.RowCount <> dv.Count + If(Me.NewRowIndex >= 0, 1, 0) Then bs.ResetBindings(False)
+        End Sub
+
+        Private Shared Function IsBlankAddedRow(row As DataRow) As Boolean
+            Dim tbl = row.Table
+            Return (row.RowState = DataRowState.Added OrElse row.RowState = DataRowState.Detached) AndAlso tbl.Columns.Cast(Of DataColumn)().All(Function(c) tbl.PrimaryKey.Contains(c) OrElse row(c).Equals(c.DefaultValue))
+        End Function
+
+        ''' <summary>
+        ''' 現在の行が、Mono で新規行に入っただけで加わった空の行なら、前の行へ移って取り除きます (未入力の新規行は確定しない)。
+        ''' </summary>
+        Public Sub RemoveBlankNewRow()
+            Dim pt = Me.CurrentCellAddress
+            Dim drv = If(s_NewRowEditingField Is Nothing OrElse m_BindingSource Is Nothing OrElse pt.Y < 0 OrElse pt.Y >= m_BindingSource.Count, Nothing, TryCast(m_BindingSource(pt.Y), DataRowView))
+            If drv Is Nothing OrElse Not IsBlankAddedRow(drv.Row) Then Return
+            Me.CurrentCell = If(pt.Y > 0, Me(pt.X, pt.Y - 1), Nothing)
+            drv.Delete()
         End Sub
 
 #End Region
