@@ -122,6 +122,19 @@ Public Class ListInputTests
         Assert.Equal({1000000002L}, Reload().Select(Function(r) r.Field(Of Long)("knyu_no")))
     End Sub
 
+    ' J5/J6: under Mono, entering the new row adds a blank row: 個別入力 there opens a new record, and the blank row is not registered.
+    <Fact>
+    Public Sub EditOnTheNewRowOpensANewRecord()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
+            Dim dgv = Grid(fm)
+            PjData.Usr.T_TDKD.Rows.Add(PjData.Usr.T_TDKD.NewRow())
+            dgv.CurrentCell = dgv(0, 1)
+            Click(fm, "btnStdEdit")
+            Assert.Equal("追加", Find(fm, "lblIndicator").Text)
+            Assert.False(DsFunc.GetHasChanges(PjData.Usr.T_TDKD))
+        End Using
+    End Sub
+
     ' J10: the selected rows go to the clipboard as tab text and as Shift-JIS CSV, in the grid's column order.
     <Fact>
     Public Sub CopyPutsSelectedRowsAsTabTextAndShiftJisCsv()

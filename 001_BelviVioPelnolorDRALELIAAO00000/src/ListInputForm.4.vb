@@ -501,6 +501,7 @@ Partial Public Class ListInputForm
     ''' <returns>確定できなかった場合 False</returns>
     Private Function ValidateData() As Boolean
         If Not dgvData.EndEdit() Then Return False
+        dgvData.RemoveBlankNewRow()
 
         If Not dgvData.IsNewRowIndex_Lgt(dgvData.CurrentCellAddress.Y) Then
             bsTdkd.EndEdit()
