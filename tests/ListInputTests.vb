@@ -135,6 +135,18 @@ Public Class ListInputTests
         End Using
     End Sub
 
+    ' J6: a right click on the new row gives the new-row menu (Mono raises no RowContextMenuStripNeeded).
+    <Fact>
+    Public Sub RightClickOnTheNewRowGivesTheNewRowMenu()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
+            Dim dgv = Grid(fm)
+            Dim rect = dgv.GetRowDisplayRectangle(dgv.NewRowIndex, False)
+            Dim mouseDown = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            mouseDown.Invoke(dgv, {New MouseEventArgs(MouseButtons.Right, 1, rect.X + 5, rect.Y + 5, 0)})
+            Assert.Equal("mnuDataRowNew", dgv.ContextMenuStrip.Name)
+        End Using
+    End Sub
+
     ' J10: the selected rows go to the clipboard as tab text and as Shift-JIS CSV, in the grid's column order.
     <Fact>
     Public Sub CopyPutsSelectedRowsAsTabTextAndShiftJisCsv()

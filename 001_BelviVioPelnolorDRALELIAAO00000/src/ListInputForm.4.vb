@@ -351,8 +351,11 @@ Partial Public Class ListInputForm
 
 #Region "行操作"
 
-    Private Sub dgvData_RowContextMenuStripNeeded(sender As Object, e As DataGridViewRowContextMenuStripNeededEventArgs) Handles dgvData.RowContextMenuStripNeeded
-        If e.RowIndex = dgvData.NewRowIndex Then e.ContextMenuStrip = mnuDataRowNew
+    ''' <summary>
+    ''' 新規行では新規行用のメニューを出す (Mono は RowContextMenuStripNeeded を発生させず、新規行に入ると行を加えるため、入る前に選ぶ)
+    ''' </summary>
+    Private Sub dgvData_MouseDown(sender As Object, e As MouseEventArgs) Handles dgvData.MouseDown
+        If e.Button = MouseButtons.Right Then dgvData.ContextMenuStrip = If(dgvData.IsNewRowIndex_Lgt(dgvData.HitTest(e.X, e.Y).RowIndex), mnuDataRowNew, mnuDataRow)
     End Sub
 
     Private Sub zpDataRowUndo_Click(sender As Object, e As EventArgs) Handles zpDataRowUndo.Click
