@@ -26,7 +26,8 @@ Public Class DgvLocationSaver
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not m_IsDisposed Then
             If disposing Then
-                If m_Dgv.RowCount = 0 Then
+                ' 新規行だけの時も (Mono は新規行に入ると行を加えるため) そのままにする
+                If m_Dgv.RowCount = 0 OrElse m_Dgv.NewRowIndex = 0 Then
                     Return
                 End If
 
