@@ -122,7 +122,7 @@ Public Class ListInputTests
         Assert.Equal({1000000002L}, Reload().Select(Function(r) r.Field(Of Long)("knyu_no")))
     End Sub
 
-    ' J5/J6: under Mono, entering the new row adds a blank row: 個別入力 there opens a new record, and the blank row is not registered.
+    ' J5: 個別入力 on the blank row Mono adds for the new row opens a new record; the blank row is dropped.
     <Fact>
     Public Sub EditOnTheNewRowOpensANewRecord()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
@@ -135,14 +135,26 @@ Public Class ListInputTests
         End Using
     End Sub
 
-    ' J6: a right click on the new row gives the new-row menu (Mono raises no RowContextMenuStripNeeded).
+    ' J6/J8: deleting all rows (as export does) leaves no current cell, not the new row (Mono adds rows there).
+    <Fact>
+    Public Sub DeletingAllRowsAddsNoBlankRow()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
+            Dim dgv = Grid(fm)
+            dgv.Rows(0).Selected = True
+            dgv.ContextMenuStrip.Items("zpDataRowDelete").PerformClick()
+            Application.DoEvents()
+            Assert.Null(dgv.CurrentCell)
+            Assert.Equal(DataRowState.Deleted, PjData.Usr.T_TDKD.Rows.Cast(Of DataRow)().Single().RowState)
+        End Using
+    End Sub
+
+    ' J6: a right click on the new row gives the new-row menu.
     <Fact>
     Public Sub RightClickOnTheNewRowGivesTheNewRowMenu()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
             Dim dgv = Grid(fm)
             Dim rect = dgv.GetRowDisplayRectangle(dgv.NewRowIndex, False)
-            Dim mouseDown = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            mouseDown.Invoke(dgv, {New MouseEventArgs(MouseButtons.Right, 1, rect.X + 5, rect.Y + 5, 0)})
+            GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dgv, {New MouseEventArgs(MouseButtons.Right, 1, rect.X + 5, rect.Y + 5, 0)})
             Assert.Equal("mnuDataRowNew", dgv.ContextMenuStrip.Name)
         End Using
     End Sub
