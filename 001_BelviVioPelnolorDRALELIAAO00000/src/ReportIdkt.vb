@@ -160,35 +160,31 @@ Public NotInheritable Class ReportIdkt
             End If
 
           End If
-          '異動年月日を書き込み
-          sheet.Cell(puc(1).ToString & simeiPos + increase).Value = GetSeirekiY(d(IDX_IDOU_YMD).ToString)
-          ' The layout for 31 and 32 has no label column, so only the year is written for it.
-          If puc(0).ToString() <> String.Empty Then
-
+          ' Reasons outside the three layouts have no columns for the date, amount or reason name.
+          If puc(1).ToString() <> String.Empty Then
+            '異動年月日を書き込み
+            sheet.Cell(puc(1).ToString & simeiPos + increase).Value = GetSeirekiY(d(IDX_IDOU_YMD).ToString)
             sheet.Cell(puc(2).ToString & simeiPos + increase).Value = GetSeirekiM(d(IDX_IDOU_YMD).ToString)
             sheet.Cell(puc(3).ToString & simeiPos + increase).Value = GetSeirekiD(d(IDX_IDOU_YMD).ToString)
-          End If
 
-          '訂正後 異動年月日の書込
-          sheet.Cell(puc(1).ToString & retaPos + increase).Value = GetSeirekiY(d(IDX_IDOU_YMD_TEISEI).ToString)
-          If puc(0).ToString() <> String.Empty Then
-
+            '訂正後 異動年月日の書込
+            sheet.Cell(puc(1).ToString & retaPos + increase).Value = GetSeirekiY(d(IDX_IDOU_YMD_TEISEI).ToString)
             sheet.Cell(puc(2).ToString & retaPos + increase).Value = GetSeirekiM(d(IDX_IDOU_YMD_TEISEI).ToString)
             sheet.Cell(puc(3).ToString & retaPos + increase).Value = GetSeirekiD(d(IDX_IDOU_YMD_TEISEI).ToString)
-          End If
-          ' The AE and BH layouts take the amount and the corrected amount; the other layouts take
-          ' reason names.
-          If puc(4).ToString() = "AE" Or puc(4).ToString() = "BH" Then
-            sheet.Cell(puc(4).ToString & nameRefPos + increase).Value = d(IDX_N1_BASE_KYUYO).ToString
-            sheet.Cell(puc(4).ToString & shuseiRefPos + increase).Value = d(IDX_N1_BASE_KYUYO_TEISEI).ToString
+            ' The AE and BH layouts take the amount and the corrected amount; the other layouts take
+            ' reason names.
+            If puc(4).ToString() = "AE" Or puc(4).ToString() = "BH" Then
+              sheet.Cell(puc(4).ToString & nameRefPos + increase).Value = d(IDX_N1_BASE_KYUYO).ToString
+              sheet.Cell(puc(4).ToString & shuseiRefPos + increase).Value = d(IDX_N1_BASE_KYUYO_TEISEI).ToString
 
-          Else
-            ' Element 0 is read from each result, so both codes need at least one matching row in
-            ' T_IDOU_JIYU.
-            Dim goal As String() = GetJiyuNm(n1_base_kyuyo)
-            Dim goal2 As String() = GetJiyuNm(n2_base_kyuyo)
-            sheet.Cell(puc(4).ToString & nameRefPos + increase).Value = goal(0)
-            sheet.Cell(puc(4).ToString & shuseiRefPos + increase).Value = goal2(0)
+            Else
+              ' Element 0 is read from each result, so both codes need at least one matching row in
+              ' T_IDOU_JIYU.
+              Dim goal As String() = GetJiyuNm(n1_base_kyuyo)
+              Dim goal2 As String() = GetJiyuNm(n2_base_kyuyo)
+              sheet.Cell(puc(4).ToString & nameRefPos + increase).Value = goal(0)
+              sheet.Cell(puc(4).ToString & shuseiRefPos + increase).Value = goal2(0)
+            End If
           End If
 
           ' Only the 40s layout has a check-flag column. A delflg of "1" writes TRUE; any other
