@@ -39,11 +39,11 @@ Public Class IdktDataFormat02
     Private Function GetHeaderCore(csvData_p As IEnumerable(Of IEnumerable(Of String))) As IdktHeaderInfo
         Dim headers = csvData_p.FirstOrDefault()
         If headers Is Nothing OrElse headers.FirstOrDefault() <> IdktHeaderInfo.RC_HEADER Then
-            Throw New TdkdDataHeaderException(String.Format("ファイル内にヘッダー情報が存在しないため、{0}取り込むことができません。", vbCrLf))
+            Throw New IdktDataHeaderException(String.Format("ファイル内にヘッダー情報が存在しないため、{0}取り込むことができません。", vbCrLf))
         End If
 
         Dim values = headers.ToArray()
-        If (values.Length < 20) Then Throw New TdkdDataHeaderException("ヘッダー行の列数が不足しています")
+        If (values.Length < 20) Then Throw New IdktDataHeaderException("ヘッダー行の列数が不足しています")
 
         Dim header As New IdktHeaderInfo()
         header.RC = values(0)
@@ -53,7 +53,7 @@ Public Class IdktDataFormat02
                                     " ツール　側フォーマット：{1:d2}{0}" &
                                     " ファイル側フォーマット：{2:d2}{0}",
                                     vbCrLf, IdktFormatVersion, header.IdktFormatVersion)
-            Throw New TdkdDataVersionException(msg)
+            Throw New IdktDataVersionException(msg)
         End If
         header.JgyoNo = StrFunc.ToNum(values(1), 0)
         header.IdentNo = StrFunc.ToNum(values(2), 0)
