@@ -236,7 +236,7 @@ Public Class UserDataDb
         col = SetRange(DataTableHelpers.AddColumn(tbl, "n1_base_kyuyo_teisei", GetType(Integer), False, -1, , , "第１基準給与(訂正)"), 0, 9999999)
         col = DataTableHelpers.AddColumn(tbl, "n2_idou_jiyu_teisei", GetType(String), True, -1, "", , "第２年金異動事由(訂正)")
 
-        col = DataTableHelpers.AddColumn(tbl, "delflg", GetType(Byte), True, -1, CByte(0), , "チェック済")
+        col = SetRange(DataTableHelpers.AddColumn(tbl, "delflg", GetType(Byte), True, -1, CByte(0), , "チェック済"), CByte(0), CByte(1))
 
         tbl.Constraints.Add("PK_" & tbl.TableName, pkc, True)
         Return tbl
