@@ -39,7 +39,7 @@ Partial Class RecordCorrectionForm
         Me.colN1IdouJiyuTeisei = New Controls.DgvCodeTextBoxColumnPx()
         Me.colN1BaseKyuyoTeisei = New Controls.DgvNumericTextBoxColumnPx()
         Me.colN2IdouJiyuTeisei = New Controls.DgvCodeTextBoxColumnPx()
-        Me.colDelflg = New System.Windows.Forms.DataGridViewCheckBoxColumn()
+        Me.colDelflg = New Controls.DgvNumericTextBoxColumnPx()
         Me.lblBottomBorder_l = New Libs.Controls.BorderLabel()
         Me.pnlConsoleArea = New System.Windows.Forms.Panel()
         Me.lblTitle_l = New System.Windows.Forms.Label()
@@ -243,10 +243,11 @@ Partial Class RecordCorrectionForm
         'colDelflg
         '
         Me.colDelflg.DataPropertyName = "delflg"
-        Me.colDelflg.FalseValue = CType(0, Byte)
+        Me.colDelflg.DefaultCellStyle = DataGridViewCellStyle4
         Me.colDelflg.HeaderText = "チェック済"
+        Me.colDelflg.MaxInputLength = 1
         Me.colDelflg.Name = "colDelflg"
-        Me.colDelflg.TrueValue = CType(1, Byte)
+        Me.colDelflg.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.colDelflg.Width = 72
         '
         'lblBottomBorder_l
@@ -389,7 +390,7 @@ Partial Class RecordCorrectionForm
     Private WithEvents colN1IdouJiyuTeisei As Controls.DgvCodeTextBoxColumnPx
     Private WithEvents colN1BaseKyuyoTeisei As Controls.DgvNumericTextBoxColumnPx
     Private WithEvents colN2IdouJiyuTeisei As Controls.DgvCodeTextBoxColumnPx
-    Private WithEvents colDelflg As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Private WithEvents colDelflg As Controls.DgvNumericTextBoxColumnPx
     Private WithEvents lblBottomBorder_l As Libs.Controls.BorderLabel
     Private WithEvents pnlConsoleArea As System.Windows.Forms.Panel
     Private WithEvents lblTitle_l As System.Windows.Forms.Label
