@@ -206,6 +206,11 @@ Public Class RecordCorrectionForm
         End Select
     End Sub
 
+    Private Sub dgvData_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgvData.CellValueChanged
+        ' 異動事由が変わると行の項目制御が変わる
+        If e.RowIndex >= 0 Then dgvData.InvalidateRow(e.RowIndex)
+    End Sub
+
     Private Sub dgvData_CurrentCellChanged(sender As Object, e As EventArgs) Handles dgvData.CurrentCellChanged
         Dim cell = dgvData.CurrentCell
         If cell Is Nothing Then Return
