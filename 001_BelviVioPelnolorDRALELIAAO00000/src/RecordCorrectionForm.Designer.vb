@@ -87,7 +87,7 @@ Partial Class RecordCorrectionForm
         Me.dgvData.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle1
         Me.dgvData.ColumnHeadersHeight = 40
         Me.dgvData.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
-        Me.dgvData.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colKnyuNo, Me.colSimeiKj, Me.colBirthYmd, Me.colSex, Me.colIdouYmd, Me.colN1IdouJiyu, Me.colN1BaseKyuyo, Me.colN2IdouJiyu, Me.colIdouYmdTeisei, Me.colN1IdouJiyuTeisei, Me.colN1BaseKyuyoTeisei, Me.colN2IdouJiyuTeisei, Me.colDelflg})
+        Me.dgvData.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colN1IdouJiyu, Me.colN2IdouJiyu, Me.colKnyuNo, Me.colSimeiKj, Me.colBirthYmd, Me.colSex, Me.colIdouYmd, Me.colN1BaseKyuyo, Me.colIdouYmdTeisei, Me.colN1IdouJiyuTeisei, Me.colN1BaseKyuyoTeisei, Me.colN2IdouJiyuTeisei, Me.colDelflg})
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.Color.White
         DataGridViewCellStyle2.Font = New System.Drawing.Font("Meiryo UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
