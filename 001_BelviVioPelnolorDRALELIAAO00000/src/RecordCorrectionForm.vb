@@ -319,6 +319,8 @@ Public Class RecordCorrectionForm
             If col Is Nothing Then Continue For
             dgvData.Focus()
             dgvData.CurrentCell = gr.Cells(col.Index)
+            ' 既にそのセルにいた場合もエラーを表示する
+            dgvData_CurrentCellChanged(dgvData, EventArgs.Empty)
             Return
         Next
     End Sub
