@@ -214,8 +214,7 @@ Friend NotInheritable Class PjData
     ''' </summary>
     Public Shared ReadOnly Property CIdktCtlDic() As Dictionary(Of Short, IdktControl)
         Get
-            ' Built once. RefreshUseN2 does not rebuild this dictionary, so its controls keep
-            ' the UseN2 value from their first build.
+            ' Built on first access; RefreshUseN2 rebuilds it with the current UseN2.
             If s_CIdktCtlDic Is Nothing Then
                 RecreateCIdktCtlDic()
             End If
@@ -239,13 +238,14 @@ Friend NotInheritable Class PjData
 #Region " UseN2 "
 
     ''' <summary>
-    ''' <see cref="UserDataDb.UseN2" /> および、<see cref="PjData.CTdkdCtlDic" /> をリフレッシュします。
+    ''' <see cref="UserDataDb.UseN2" /> および、<see cref="PjData.CTdkdCtlDic" />、<see cref="PjData.CIdktCtlDic" /> をリフレッシュします。
     ''' </summary>
     Public Shared Sub RefreshUseN2()
         ' UseN2 must be reset before the rebuild, because each TdkdControl reads Usr.UseN2
         ' when constructed.
         Usr.ResetUseN2()
         RecreateCTdkdCtlDic()
+        RecreateCIdktCtlDic()
     End Sub
 
 #End Region
