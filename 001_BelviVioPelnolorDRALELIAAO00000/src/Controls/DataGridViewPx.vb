@@ -452,8 +452,8 @@ Namespace Controls
             m_UserAddingRow = True
             Try
                 MyBase.OnUserAddedRow(e)
-                ' Mono は一覧に行があると AddNew した行を新規行のまま残し、その行の編集を終える時に取り消すため、確定しておく (空のまま離れた行は RepairBoundRows が取り除く)
-                If s_NewRowEditingField IsNot Nothing AndAlso m_BindingSource IsNot Nothing AndAlso Me.RowCount = m_BindingSource.Count Then
+                ' Mono は一覧に行があると AddNew した行を新規行のまま残し、その行の編集を終える時に取り消すため、編集が始まったら確定しておく (空のまま離れた行は RepairBoundRows が取り除く)
+                If s_NewRowEditingField IsNot Nothing AndAlso m_BindingSource IsNot Nothing AndAlso Me.RowCount = m_BindingSource.Count AndAlso Me.IsCurrentCellInEditMode Then
                     m_BindingSource.EndEdit()
                 End If
             Finally
