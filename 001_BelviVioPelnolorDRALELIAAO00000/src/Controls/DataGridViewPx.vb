@@ -447,7 +447,7 @@ Namespace Controls
 
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
             ' Mono は一覧に加わった行を表示し直す前に位置を移すため、一覧に既に行がある位置の新規行では (グリッド自身の追加中を除き) AddNew しない
-            If Not m_UserAddingRow AndAlso m_BindingSource IsNot Nothing AndAlso m_BindingSource.Count > e.Row.Index Then Return
+            If s_NewRowEditingField IsNot Nothing AndAlso Not m_UserAddingRow AndAlso m_BindingSource IsNot Nothing AndAlso m_BindingSource.Count > e.Row.Index Then Return
             ' Mono はここで AddNew し、その位置変更で再び新規行へ入る
             m_UserAddingRow = True
             Try
