@@ -52,7 +52,15 @@ Friend NotInheritable Class PjFunc
     ''' ToolStrip 上のボタンをスケーリングします。
     ''' </summary>
     Public Shared Sub ScaleToolStripButtons(ByVal tb As ToolStrip, ByVal factor As SizeF, ByVal specified As BoundsSpecified)
-        ToolStripExtension.ScaleToolStripButtons(tb, factor, specified)
+        ' The whole size is scaled, but only when height is part of the requested scaling.
+        If (specified And BoundsSpecified.Height) = BoundsSpecified.Height Then
+            ' AutoSize buttons are skipped because they size themselves.
+            Dim tbs As IEnumerable(Of ToolStripButton) = _
+                tb.Items.OfType(Of ToolStripButton)().Where(Function(c) Not c.AutoSize)
+            For Each tb1 As ToolStripButton In tbs
+                tb1.Size = DpiFunc.FactoredSize(tb1.Size, factor)
+            Next
+        End If
     End Sub
 
     ''' <summary>

@@ -9,6 +9,22 @@ Public Class PauseRedraw
     Implements IDisposable
 
     ''' <summary>
+    ''' Win32 メッセージ「WM_SETREDRAW」を表します。
+    ''' </summary>
+    Const WM_SETREDRAW As Int32 = &HB
+
+    ''' <summary>
+    ''' 指定されたウィンドウに、指定されたメッセージを送ります。
+    ''' </summary>
+    ''' <param name="hwnd">メッセージを送るウィンドウ</param>
+    ''' <param name="msg">送るメッセージ</param>
+    ''' <param name="wParam">追加のメッセージ固有情報</param>
+    ''' <param name="lParam">追加のメッセージ固有情報</param>
+    <DllImport("user32.dll", EntryPoint:="SendMessageW", ExactSpelling:=True, CharSet:=CharSet.Unicode)> _
+    Private Shared Function SendMessage(ByVal hwnd As IntPtr, ByVal msg As Int32, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
+    End Function
+
+    ''' <summary>
     ''' 再描画処理対象のコントロールを表します。
     ''' </summary>
     Dim m_Control As Control
@@ -85,8 +101,16 @@ Public Class PauseRedraw
     ''' <param name="ctl">再描画処理の有効/無効を設定するコントロール。</param>
     ''' <param name="redeaw">有効にする場合にのみ <c>true</c>。</param>
     Public Shared Sub SetRedraw(ByVal ctl As Control, ByVal redeaw As Boolean)
-        ' WM_SETREDRAW (user32 SendMessageW) is not available under Mono, so drawing is not
-        ' suspended; the window handle is still created as before, and Dispose repaints.
-        Dim hwnd As IntPtr = ctl.Handle
+        ' Mono has no user32 WM_SETREDRAW: drawing is not suspended there, and only the handle is made.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Dim hwnd As IntPtr = ctl.Handle
+            Return
+        End If
+        If redeaw Then
+            ' wParam 1 enables drawing and 0 disables it; lParam is unused by this message.
+            PauseRedraw.SendMessage(ctl.Handle, PauseRedraw.WM_SETREDRAW, New IntPtr(1), IntPtr.Zero)
+        Else
+            PauseRedraw.SendMessage(ctl.Handle, PauseRedraw.WM_SETREDRAW, IntPtr.Zero, IntPtr.Zero)
+        End If
     End Sub
 End Class
