@@ -14,14 +14,6 @@ Public Class EnvironmentTests
         {"txtKetteiSoufuPostalCode", "1000001"}, {"txtKetteiSoufuAddrKj", "東京都千代田区"}, {"txtToiawaseTelNo", "03-1234-5678"},
         {"txtHoujinNo", "1234567890123"}}
 
-    Private Shared Function Find(fm As Form, name As String) As Control
-        Dim limit = Now.AddSeconds(10)
-        Do While fm.Controls.Find(name, True).Length = 0 AndAlso Now < limit
-            Application.DoEvents()
-        Loop
-        Return fm.Controls.Find(name, True).First()
-    End Function
-
     Private Shared Sub Fill(fm As Form, values As IDictionary(Of String, String))
         For Each kv In values
             Find(fm, kv.Key).Text = kv.Value

@@ -100,14 +100,6 @@ Public Class FileIOTests
         End Using
     End Sub
 
-    Private Shared Function Find(fm As Form, name As String) As Control
-        Dim limit = Now.AddSeconds(10)
-        Do While fm.Controls.Find(name, True).Length = 0 AndAlso Now < limit
-            Application.DoEvents()
-        Loop
-        Return fm.Controls.Find(name, True).First()
-    End Function
-
     <Fact>
     Public Sub PasteFromTheListScreenAddsTwoLines()
         OpenData()

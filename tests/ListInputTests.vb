@@ -19,14 +19,6 @@ Public Class ListInputTests
         Next
     End Sub
 
-    Private Shared Function Find(fm As Form, name As String) As Control
-        Dim limit = Now.AddSeconds(10)
-        Do While fm.Controls.Find(name, True).Length = 0 AndAlso Now < limit
-            Application.DoEvents()
-        Loop
-        Return fm.Controls.Find(name, True).First()
-    End Function
-
     ''' <summary>事業所を登録し、行を登録済みにしてから、プログラムの開始 (メニュー) から一覧入力を開く。確認には OK で答える</summary>
     Private Shared Function OpenList(answer As Windows.Forms.Timer, ParamArray rows As Object()()) As FmMain
         PjData.OpenDSys()
