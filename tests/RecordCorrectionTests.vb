@@ -76,20 +76,29 @@ Public Class RecordCorrectionTests
         File.Delete(path)
     End Sub
 
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
+    Private Declare Function XSetInputFocus Lib "libX11.so.6" (display As IntPtr, window As IntPtr, revertTo As Integer, time As IntPtr) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (display As IntPtr) As Integer
+
     <Fact>
     Public Sub HundredFirstRowRefused()
         For i = 1 To PjConsts.MaxIdktDataCount
             AddRow(i, "11")
         Next
+        PjData.Usr.UpdateIdkt()
         Using fm As New Form(), f As New RecordCorrectionForm()
             fm.Controls.Add(f)
             fm.Show()
             Application.DoEvents()
-            Dim dgv = f.dgvData
-            dgv.CurrentCell = dgv(0, 0)
-            Assert.True(dgv.IsCurrentCellInEditMode OrElse dgv.BeginEdit(False))
-            dgv.CurrentCell = dgv(0, dgv.NewRowIndex)
-            Assert.False(dgv.IsCurrentCellInEditMode OrElse dgv.BeginEdit(False))
+            ' SendKeys は X の入力フォーカスのある窓へ送る (ウィンドウマネージャーのない Xvfb では自分で移す)
+            Dim d = XOpenDisplay(IntPtr.Zero)
+            XSetInputFocus(d, fm.Handle, 2, IntPtr.Zero)
+            XCloseDisplay(d)
+            f.dgvData.Focus()
+            ' 利用者と同じく、キーで新規行へ入って入力する
+            SendKeys.SendWait("^{DOWN}")
+            SendKeys.SendWait("5{TAB}")
+            Assert.Equal(PjConsts.MaxIdktDataCount + 1, f.dgvData.RowCount)
             Assert.Equal(PjConsts.MaxIdktDataCount, PjData.Usr.T_IDKT.Rows.Count)
         End Using
     End Sub

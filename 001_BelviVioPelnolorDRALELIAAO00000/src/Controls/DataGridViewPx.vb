@@ -448,6 +448,12 @@ Namespace Controls
         Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
             ' Mono は一覧に加わった行を表示し直す前に位置を移すため、一覧に既に行がある位置の新規行では (グリッド自身の追加中を除き) AddNew しない
             If s_NewRowEditingField IsNot Nothing AndAlso Not m_UserAddingRow AndAlso m_BindingSource IsNot Nothing AndAlso m_BindingSource.Count > e.Row.Index Then Return
+            ' Mono は新規行へ入っただけで AddNew するため、.NET と同じく、新規行の編集の開始 (CellBeginEdit) が断られたら追加しない
+            If s_NewRowEditingField IsNot Nothing AndAlso Not m_UserAddingRow Then
+                Dim be = New DataGridViewCellCancelEventArgs(Me.CurrentCellAddress.X, e.Row.Index)
+                Me.OnCellBeginEdit(be)
+                If be.Cancel Then Return
+            End If
             ' Mono はここで AddNew し、その位置変更で再び新規行へ入る
             m_UserAddingRow = True
             Try
