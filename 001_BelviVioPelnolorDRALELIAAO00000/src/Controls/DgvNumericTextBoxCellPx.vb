@@ -47,6 +47,14 @@ Namespace Controls
 
         End Sub
 
+        ''' <summary>
+        ''' 空の入力は値なし (DataSourceNullValue) にします。Mono は "" を数値に変換しようとして失敗し、セルを離れられないため。
+        ''' </summary>
+        Public Overrides Function ParseFormattedValue(formattedValue As Object, cellStyle As DataGridViewCellStyle, formattedValueTypeConverter As System.ComponentModel.TypeConverter, valueTypeConverter As System.ComponentModel.TypeConverter) As Object
+            If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso String.IsNullOrEmpty(TryCast(formattedValue, String)) Then Return cellStyle.DataSourceNullValue
+            Return MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter)
+        End Function
+
     End Class
 
 End Namespace
