@@ -140,6 +140,41 @@ Public Class ListInputTests
         End Using
     End Sub
 
+    ' J6: filtering while a cell is in edit writes its value into no other row.
+    <Fact>
+    Public Sub FilterChangesNoRow()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001), Person(1000000002, "鈴木　一郎", "31"))
+            Dim dgv = Grid(fm)
+            dgv.Focus()
+            dgv.CurrentCell = dgv(0, 0)
+            DirectCast(Find(fm, "ListInputForm"), ListInputForm).SelectNextTab()
+            Dim keyword = Find(fm, "txtKeyword")
+            keyword.Focus()
+            For Each word In {"鈴木", ""}
+                keyword.Text = word
+                DirectCast(Find(fm, "btnFilter"), Button).PerformClick()
+                Application.DoEvents()
+            Next
+            Assert.Equal(2, dgv.Rows.Count - 1)
+            Assert.False(DsFunc.GetHasChanges(PjData.Usr.T_TDKD))
+        End Using
+    End Sub
+
+    ' J6/J11: an emptied number cell stores no value and lets the cursor go.
+    <Fact>
+    Public Sub EmptiedNumberCellStoresNoValue()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
+            Dim dgv = Grid(fm)
+            Dim col = dgv.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "knyu_no").Index
+            dgv.Focus()
+            dgv.CurrentCell = dgv(col, 0)
+            dgv.EditingControl.Text = ""
+            dgv.CurrentCell = dgv(col + 1, 0)
+            Assert.Equal(col + 1, dgv.CurrentCellAddress.X)
+            Assert.Equal(DBNull.Value, PjData.Usr.T_TDKD.Rows(0)("knyu_no"))
+        End Using
+    End Sub
+
     ' J6: a right click on the new row gives the new-row menu.
     <Fact>
     Public Sub RightClickOnTheNewRowGivesTheNewRowMenu()

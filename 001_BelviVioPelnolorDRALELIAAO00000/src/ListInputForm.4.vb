@@ -502,7 +502,7 @@ Partial Public Class ListInputForm
     ''' 編集中のセルと行を確定する (未入力の新規行は確定しない)
     ''' </summary>
     ''' <returns>確定できなかった場合 False</returns>
-    Private Function ValidateData() As Boolean
+    Friend Function ValidateData() As Boolean
         If Not dgvData.EndEdit() Then Return False
         dgvData.RemoveBlankNewRow()
 
