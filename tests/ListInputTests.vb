@@ -202,6 +202,19 @@ Public Class ListInputTests
         End Using
     End Sub
 
+    ' J10: rows chosen as a user does, a click on one row header and a Shift+click on another, are all copied.
+    <Fact>
+    Public Sub ShiftClickedRowsAreAllCopied()
+        Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001), Person(1000000002), Person(1000000003))
+            Dim dgv = Grid(fm)
+            Dim header = Function(row As Integer) dgv.PointToScreen(dgv.GetCellDisplayRectangle(-1, row, False).Location + New Size(10, 5))
+            UserClick(fm, header(0))
+            UserClick(fm, header(2), withShift:=True)
+            dgv.ContextMenuStrip.Items("zpDataRowCopy").PerformClick()
+            Assert.Equal({"1000000001", "1000000002", "1000000003"}, Clipboard.GetText().Split({vbCrLf}, StringSplitOptions.None).Select(Function(l) l.Split(CChar(vbTab))(2)))
+        End Using
+    End Sub
+
     ' J12: the list's (テスト) button opens the test screen, whose Copy Matrix puts the reason matrix on the clipboard.
     <Fact>
     Public Sub TestButtonOpensTheTestScreen()

@@ -76,10 +76,6 @@ Public Class RecordCorrectionTests
         File.Delete(path)
     End Sub
 
-    Private Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
-    Private Declare Function XSetInputFocus Lib "libX11.so.6" (display As IntPtr, window As IntPtr, revertTo As Integer, time As IntPtr) As Integer
-    Private Declare Function XCloseDisplay Lib "libX11.so.6" (display As IntPtr) As Integer
-
     <Fact>
     Public Sub HundredFirstRowRefused()
         For i = 1 To PjConsts.MaxIdktDataCount

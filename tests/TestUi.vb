@@ -10,4 +10,34 @@ Friend Module TestUi
         Return fm.Controls.Find(name, True).First()
     End Function
 
+    Friend Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
+    Friend Declare Function XSetInputFocus Lib "libX11.so.6" (display As IntPtr, window As IntPtr, revertTo As Integer, time As IntPtr) As Integer
+    Friend Declare Function XCloseDisplay Lib "libX11.so.6" (display As IntPtr) As Integer
+    Private Declare Function XFlush Lib "libX11.so.6" (display As IntPtr) As Integer
+    Private Declare Function XKeysymToKeycode Lib "libX11.so.6" (display As IntPtr, keysym As IntPtr) As Byte
+    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (display As IntPtr, screen As Integer, x As Integer, y As Integer, delay As IntPtr) As Integer
+    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (display As IntPtr, button As Integer, isPress As Boolean, delay As IntPtr) As Integer
+    Private Declare Function XTestFakeKeyEvent Lib "libXtst.so.6" (display As IntPtr, keycode As Integer, isPress As Boolean, delay As IntPtr) As Integer
+
+    ''' <summary>Clicks the screen point with the X server's own input (XTest), as a user does, holding Shift when asked, and lets the program handle it.</summary>
+    Friend Sub UserClick(fm As Form, pt As Point, Optional withShift As Boolean = False)
+        Dim d = XOpenDisplay(IntPtr.Zero)
+        ' ウィンドウマネージャーのない Xvfb では、キーの届く窓を自分で決める
+        XSetInputFocus(d, fm.Handle, 2, IntPtr.Zero)
+        Dim shift = XKeysymToKeycode(d, New IntPtr(&HFFE1))
+        Dim handle = Sub(sent As Integer)
+                         XFlush(d)
+                         Dim limit = Now.AddSeconds(0.2)
+                         Do While Now < limit
+                             Application.DoEvents()
+                         Loop
+                     End Sub
+        If withShift Then handle(XTestFakeKeyEvent(d, shift, True, IntPtr.Zero))
+        handle(XTestFakeMotionEvent(d, -1, pt.X, pt.Y, IntPtr.Zero))
+        handle(XTestFakeButtonEvent(d, 1, True, IntPtr.Zero))
+        handle(XTestFakeButtonEvent(d, 1, False, IntPtr.Zero))
+        If withShift Then handle(XTestFakeKeyEvent(d, shift, False, IntPtr.Zero))
+        XCloseDisplay(d)
+    End Sub
+
 End Module

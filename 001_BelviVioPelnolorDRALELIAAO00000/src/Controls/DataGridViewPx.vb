@@ -49,7 +49,11 @@ Namespace Controls
             GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Private Shared ReadOnly s_CurrentCellField As Reflection.FieldInfo =
             GetType(DataGridView).GetField("currentCell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        ' Mono が行の範囲選択の起点にする行 (.NET にはこのフィールドは無い)
+        Private Shared ReadOnly s_SelectedRowField As Reflection.FieldInfo =
+            GetType(DataGridView).GetField("selected_row", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Private m_UserAddingRow As Boolean
+        Private m_RowHeaderPressed As Boolean
         Private m_RepairPosted As Boolean
         Private m_BindingSource As BindingSource
 
@@ -195,7 +199,22 @@ Namespace Controls
 
             If ProcessKey(e.KeyData) Then Return True
 
-            Return MyBase.ProcessDataGridViewKey(e)
+            ' Mono は Shift+上下キーで行を選び足さない (行ヘッダー選択でもセルを選び、このグリッドはそれを無視する) ため、選ばれた行からなら起点の行から移った行までを選ぶ
+            Dim extendRows = s_SelectedRowField IsNot Nothing AndAlso e.Shift AndAlso (e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) AndAlso Me.IsSelectedRow_Lgt(Me.CurrentCellAddress.Y)
+            Dim ret = MyBase.ProcessDataGridViewKey(e)
+            If extendRows Then SelectRowsFromAnchor(Me.CurrentCellAddress.Y)
+            Return ret
+        End Function
+
+        ''' <summary>Mono は修飾キー付きの上下キーを編集コントロールへ渡すため、.NET と同じく、Shift+上下は編集コントロールが求めなければグリッドで処理する。</summary>
+        Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+            Dim keyData = CType(m.WParam.ToInt32(), Keys) Or Control.ModifierKeys
+            Dim ec = TryCast(Me.EditingControl, IDataGridViewEditingControl)
+            If s_SelectedRowField IsNot Nothing AndAlso m.Msg = &H100 AndAlso ec IsNot Nothing AndAlso (keyData = (Keys.Shift Or Keys.Up) OrElse keyData = (Keys.Shift Or Keys.Down)) AndAlso
+               Not ec.EditingControlWantsInputKey(keyData, True) Then
+                Return Me.ProcessDataGridViewKey(New KeyEventArgs(keyData))
+            End If
+            Return MyBase.ProcessKeyPreview(m)
         End Function
 
         ' キー入力された時の処理
@@ -335,11 +354,14 @@ Namespace Controls
 
         <DebuggerStepThrough()> _
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            ' Mono は右クリックでも行を選び直すため、それまで選ばれていた行を覚えておく
+            Dim rowsBefore = SelectedRowsOnMono()
             MyBase.OnMouseDown(e)
 
             Select Case e.Button
                 Case MouseButtons.Left
                     Dim hti = Me.HitTest(e.X, e.Y)
+                    m_RowHeaderPressed = hti.Type = DataGridViewHitTestType.RowHeader
 
                     If hti.Type = DataGridViewHitTestType.Cell Then
                         ' nop
@@ -347,7 +369,10 @@ Namespace Controls
                         ' A left click on the header of an already selected row moves the current
                         ' cell to column 0 of that row, so the grid needs at least one column.
                         If Me.IsSelectedRow_Lgt(hti.RowIndex) Then
+                            ' Mono は現在のセルを移すと選択を解くため、Shift/Ctrl+クリックで選ばれた行を選び直す
+                            Dim selectedRows = SelectedRowsOnMono()
                             Me.CurrentCell = Me(0, hti.RowIndex)
+                            ReselectRows(selectedRows)
                         End If
                     End If
 
@@ -369,14 +394,44 @@ Namespace Controls
                         ' On an unselected row the row becomes current and selected; on a selected
                         ' row only the current cell address moves, without validation, so an
                         ' existing multi-row selection is kept.
-                        If Not Me.IsSelectedRow_Lgt(hti.RowIndex) Then
+                        If Not If(rowsBefore?.Contains(hti.RowIndex), Me.IsSelectedRow_Lgt(hti.RowIndex)) Then
                             Me.CurrentCell = Me(0, hti.RowIndex)
                             SetSelectedRowCore(hti.RowIndex, True)
                         Else
                             SetCurrentCellAddressCore(0, hti.RowIndex, True, False, False)
+                            ReselectRows(rowsBefore)
                         End If
                     End If
             End Select
+        End Sub
+
+        ''' <summary>Mono は行ヘッダーからドラッグしても行を選び足さないため、押した行から今の行までを選ぶ。</summary>
+        Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            If s_SelectedRowField IsNot Nothing AndAlso m_RowHeaderPressed AndAlso e.Button = MouseButtons.Left Then SelectRowsFromAnchor(Me.HitTest(e.X, e.Y).RowIndex)
+        End Sub
+
+        ''' <summary>Mono では選ばれている行、.NET では Nothing を返す。</summary>
+        Private Function SelectedRowsOnMono() As Integer()
+            Return If(s_SelectedRowField Is Nothing, Nothing, Me.EnumSelectedRowIndexes_Lgt().ToArray())
+        End Function
+
+        ''' <summary>rows (Nothing なら何もしない) の行を選び直す。</summary>
+        Private Sub ReselectRows(rows As Integer())
+            If rows Is Nothing Then Return
+            For Each rowIndex In rows.Where(Function(r) r < Me.RowCount)
+                SetSelectedRowCore(rowIndex, True)
+            Next
+        End Sub
+
+        ''' <summary>(Mono) 範囲選択の起点の行から rowIndex の行までを選び、ほかの行の選択を解く。</summary>
+        Private Sub SelectRowsFromAnchor(rowIndex As Integer)
+            Dim anchor = CInt(s_SelectedRowField.GetValue(Me))
+            If anchor < 0 OrElse anchor >= Me.RowCount OrElse rowIndex < 0 Then Return
+            For i = 0 To Me.RowCount - 1
+                Dim selected = i >= Math.Min(anchor, rowIndex) AndAlso i <= Math.Max(anchor, rowIndex)
+                If Me.IsSelectedRow_Lgt(i) <> selected Then SetSelectedRowCore(i, selected)
+            Next
         End Sub
 
 #End Region
