@@ -25,19 +25,21 @@ Friend Module TestUi
         ' ウィンドウマネージャーのない Xvfb では、キーの届く窓を自分で決める
         XSetInputFocus(d, fm.Handle, 2, IntPtr.Zero)
         Dim shift = XKeysymToKeycode(d, New IntPtr(&HFFE1))
-        Dim handle = Sub(sent As Integer)
-                         XFlush(d)
-                         Dim limit = Now.AddSeconds(0.2)
-                         Do While Now < limit
-                             Application.DoEvents()
-                         Loop
-                     End Sub
-        If withShift Then handle(XTestFakeKeyEvent(d, shift, True, IntPtr.Zero))
-        handle(XTestFakeMotionEvent(d, -1, pt.X, pt.Y, IntPtr.Zero))
-        handle(XTestFakeButtonEvent(d, 1, True, IntPtr.Zero))
-        handle(XTestFakeButtonEvent(d, 1, False, IntPtr.Zero))
-        If withShift Then handle(XTestFakeKeyEvent(d, shift, False, IntPtr.Zero))
+        ' Mono は修飾キーの状態を自分が処理したキーから知るため、入力を一つずつ届けて処理させる
+        If withShift Then XTestFakeKeyEvent(d, shift, True, IntPtr.Zero) : Pump(d)
+        XTestFakeMotionEvent(d, -1, pt.X, pt.Y, IntPtr.Zero) : Pump(d)
+        XTestFakeButtonEvent(d, 1, True, IntPtr.Zero) : Pump(d)
+        XTestFakeButtonEvent(d, 1, False, IntPtr.Zero) : Pump(d)
+        If withShift Then XTestFakeKeyEvent(d, shift, False, IntPtr.Zero) : Pump(d)
         XCloseDisplay(d)
+    End Sub
+
+    Private Sub Pump(d As IntPtr)
+        XFlush(d)
+        Dim limit = Now.AddSeconds(0.2)
+        Do While Now < limit
+            Application.DoEvents()
+        Loop
     End Sub
 
 End Module
