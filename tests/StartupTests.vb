@@ -86,8 +86,11 @@ Public Class StartupTests
         Using f As New Form With {.StartPosition = FormStartPosition.Manual, .Bounds = New Rectangle(10, 20, 700, 500)}
             PjFunc.StoreFormLayout(f)
         End Using
-        Using g As New Form
-            PjFunc.LoadFormLayout(g)
+        ' 次の開始: メイン画面と同じく画面中央に出る設定で、Load で読み込む
+        Using g As New Form With {.StartPosition = FormStartPosition.CenterScreen}
+            AddHandler g.Load, Sub() PjFunc.LoadFormLayout(g)
+            g.Show()
+            Application.DoEvents()
             Assert.Equal(New Rectangle(10, 20, 700, 500), g.Bounds)
         End Using
     End Sub

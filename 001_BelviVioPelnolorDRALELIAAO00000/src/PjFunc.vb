@@ -206,7 +206,8 @@ Friend NotInheritable Class PjFunc
                 fm.WindowState = lay.WindowState
             End If
             ' Saved bounds are clamped to the current screen, which may differ from the one
-            ' they were saved on.
+            ' they were saved on. The saved place replaces the designed start position.
+            fm.StartPosition = FormStartPosition.Manual
             fm.Bounds = AdjustBounds(fm, lay.Bounds)
 
         Catch ex As Exception
