@@ -26,8 +26,7 @@ Public Class EnvironmentTests
         Dim fm As New FmMain()
         fm.Show()
         DirectCast(Find(fm, "btnUf800"), Button).PerformClick()
-        AddHandler answer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.DialogResult = DialogResult.OK)
-        answer.Start()
+        AnswerOk(answer)
         Return fm
     End Function
 

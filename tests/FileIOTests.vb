@@ -108,8 +108,7 @@ Public Class FileIOTests
         MsgBoxR.Caption = "DRALELIA"
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm As New FmMain()
             fm.Show()
-            AddHandler answer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.DialogResult = DialogResult.OK)
-            answer.Start()
+            AnswerOk(answer)
             DirectCast(Find(fm, "btnUf200"), Button).PerformClick()
             DirectCast(Find(fm, "tbStandard"), ToolStrip).Items("btnStdPaste").PerformClick()
         End Using

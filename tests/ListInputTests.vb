@@ -41,8 +41,7 @@ Public Class ListInputTests
             Application.DoEvents()
         Loop
         DirectCast(Find(fm, "btnUf200"), Button).PerformClick()
-        AddHandler answer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.DialogResult = DialogResult.OK)
-        answer.Start()
+        AnswerOk(answer)
         Return fm
     End Function
 

@@ -10,6 +10,12 @@ Friend Module TestUi
         Return fm.Controls.Find(name, True).First()
     End Function
 
+    ''' <summary>From now on, each tick of the timer answers the program's open dialogs with OK.</summary>
+    Friend Sub AnswerOk(answer As Windows.Forms.Timer)
+        AddHandler answer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.DialogResult = DialogResult.OK)
+        answer.Start()
+    End Sub
+
     Friend Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
     Friend Declare Function XSetInputFocus Lib "libX11.so.6" (display As IntPtr, window As IntPtr, revertTo As Integer, time As IntPtr) As Integer
     Friend Declare Function XCloseDisplay Lib "libX11.so.6" (display As IntPtr) As Integer
