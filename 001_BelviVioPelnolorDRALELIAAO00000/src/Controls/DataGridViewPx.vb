@@ -355,7 +355,7 @@ Namespace Controls
         <DebuggerStepThrough()> _
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             ' Mono は右クリックでも行を選び直すため、それまで選ばれていた行を覚えておく
-            Dim rowsBefore = SelectedRowsOnMono()
+            Dim rowsBefore = If(e.Button = MouseButtons.Right, SelectedRowsOnMono(), Nothing)
             MyBase.OnMouseDown(e)
 
             Select Case e.Button
