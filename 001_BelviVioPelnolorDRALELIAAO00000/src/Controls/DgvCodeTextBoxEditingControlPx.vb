@@ -29,6 +29,11 @@ Namespace Controls
         Private Shared s_GRIP_WIDTH As Integer = 6
 
         ''' <summary>
+        ''' このインスタンスのサイズグリップの幅 DPI 対応
+        ''' </summary>
+        Private m_GripWidth As Integer = s_GRIP_WIDTH
+
+        ''' <summary>
         '''  コントロールのクラスの新しいインスタンスを初期化します。
         ''' </summary>
         Public Sub New()
@@ -50,10 +55,9 @@ Namespace Controls
                 Return
             End If
 
-            ' The grip width is Shared, so scaling any one instance rescales the value that every
-            ' instance of this control uses.
+            ' Each instance scales its own grip width, starting from the Shared base value.
             If (specified And BoundsSpecified.Width) = BoundsSpecified.Width Then
-                s_GRIP_WIDTH = DpiFunc.FactoredWidth(s_GRIP_WIDTH, factor)
+                m_GripWidth = DpiFunc.FactoredWidth(m_GripWidth, factor)
             End If
 
             MyBase.ScaleControl(factor, specified)
@@ -311,7 +315,7 @@ Namespace Controls
                 Dim col As DgvCodeTextBoxColumnPx = CType(EditingControlDataGridView.Columns(p.X), DgvCodeTextBoxColumnPx)
                 ' Column width plus room for the scroll bar or the grip. For example, a 120 px
                 ' column with a non-scrolling list and a grip width of 6 gives 126.
-                Return col.Width + If(IsListScrollable, SystemInformation.VerticalScrollBarWidth, s_GRIP_WIDTH)
+                Return col.Width + If(IsListScrollable, SystemInformation.VerticalScrollBarWidth, m_GripWidth)
             End If
 
             Return MyBase.GetDropDownListWidth()
