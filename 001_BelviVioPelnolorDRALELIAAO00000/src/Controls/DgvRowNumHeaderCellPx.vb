@@ -135,15 +135,15 @@ Namespace Controls
             'BindingSource が前提。固定行(タイトル行等)の取得は考慮されていません。
             Dim bs As System.Windows.Forms.BindingSource = TryCast(dgv.DataSource, System.Windows.Forms.BindingSource)
             ' Only a BindingSource or a DataView is accepted. A grid with no DataSource, or with
-            ' any other source, throws here. GetForeColor calls this for every header, so that
-            ' happens while painting.
+            ' any other source, has no DataRow here, so Nothing is returned and GetForeColor
+            ' falls back to the default colour.
             Dim rowv As DataView
             If bs IsNot Nothing Then
                 rowv = bs.InternalDataView()
             Else
                 rowv = TryCast(dgv.DataSource, DataView)
                 If rowv Is Nothing Then
-                    Throw New ApplicationException("DataSource を処理できません")
+                    Return Nothing
                 End If
             End If
 
