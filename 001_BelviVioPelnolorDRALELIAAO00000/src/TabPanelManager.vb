@@ -125,7 +125,9 @@ Public Class TabPanelManager
     Public Sub SelectFirstTab()
         ' GetFirstTab(True) yields Nothing when there are no tabs or all are disabled, so
         ' those cases and a veto all throw.
-        If Not (SetActiveTab(m_TabOrder.GetFirstTab(True))) Then Throw New InvalidOperationException("タブが存在しない、全てのタブが非活性、または先頭タブの選択がキャンセルされました")
+        Dim firstTab = m_TabOrder.GetFirstTab(True)
+        If (firstTab IsNot Nothing AndAlso firstTab Is m_ActiveTab) Then Exit Sub
+        If Not (SetActiveTab(firstTab)) Then Throw New InvalidOperationException("タブが存在しない、全てのタブが非活性、または先頭タブの選択がキャンセルされました")
     End Sub
 
     Public Sub SelectNextTab()
