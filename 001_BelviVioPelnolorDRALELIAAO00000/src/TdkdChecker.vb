@@ -234,8 +234,8 @@ Public NotInheritable Class TdkdChecker
     For Each rowGroup In rowGroups
       ' The warning is put on the first key column of every row in the group.
       rowGroup.ForEach(Sub(row) SetCellError(row, KeyColumns.First(), WarningMessage))
-      ' This counts groups, not rows: three identical rows add 1.
-      errCnt += 1
+      ' This counts rows, not groups: three identical rows add 3.
+      errCnt += rowGroup.Count()
     Next rowGroup
 
     Return errCnt
