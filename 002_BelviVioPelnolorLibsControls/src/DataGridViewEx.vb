@@ -252,13 +252,25 @@ Public Class DataGridViewEx
             scrollingCount = Math.Min(Math.Max(scrollingCount, lastScrollingIndex + 1), ColumnCount - 1)
 
             ' スクロールする
-            FirstDisplayedScrollingColumnIndex = scrollingCount
+            Dim stepDir As Integer = If(m_HWheelDelta > 0, 1, -1)
+            Dim visibleIndex As Integer = FindVisibleColumnIndex(scrollingCount, lastScrollingIndex + 1, stepDir)
+            If visibleIndex < 0 Then visibleIndex = FindVisibleColumnIndex(scrollingCount, lastScrollingIndex + 1, -stepDir)
+            If visibleIndex >= 0 Then FirstDisplayedScrollingColumnIndex = visibleIndex
             ' マウスのデルタ値を正規化
             m_HWheelDelta = m_HWheelDelta Mod (WHEEL_DELTA \ 2)
         End If
 
         ' MouseHWheel event の結果は必ず 1
         Return New IntPtr(1)
+    End Function
+    ' index から stepDir 方向へ、表示されている列のインデックスを探す(見つからない場合は -1)
+    Private Function FindVisibleColumnIndex(ByVal index As Integer, ByVal minIndex As Integer, ByVal stepDir As Integer) As Integer
+        Dim i As Integer = index
+        Do While i >= minIndex AndAlso i < ColumnCount
+            If Columns(i).Visible Then Return i
+            i += stepDir
+        Loop
+        Return -1
     End Function
     ' WM_MOUSEHWHEEL の際に処理を行う
     Private Sub MouseHWheelMsg(ByRef m As Message)
@@ -309,11 +321,18 @@ Public Class DataGridViewEx
     End Function
 
     ''' <summary>
-    ''' WParamに含まれる、SHIFTやCTRLなどのキーの状態を返す
+    ''' WParamに含まれる、マウスボタンの状態を返す
     ''' </summary>
     ''' <param name="wParam">メッセージのWParam</param>
     Private Shared Function GET_KEYSTATE_WPARAM(ByVal wParam As IntPtr) As MouseButtons
-        Return CType(LowInt32(wParam) And &HFFFF, MouseButtons)
+        Dim keyState As Integer = LowInt32(wParam) And &HFFFF
+        Dim buttons As MouseButtons = MouseButtons.None
+        If (keyState And &H1) <> 0 Then buttons = buttons Or MouseButtons.Left
+        If (keyState And &H2) <> 0 Then buttons = buttons Or MouseButtons.Right
+        If (keyState And &H10) <> 0 Then buttons = buttons Or MouseButtons.Middle
+        If (keyState And &H20) <> 0 Then buttons = buttons Or MouseButtons.XButton1
+        If (keyState And &H40) <> 0 Then buttons = buttons Or MouseButtons.XButton2
+        Return buttons
     End Function
 
     ' WParamに含まれるホイールのデルタ値
