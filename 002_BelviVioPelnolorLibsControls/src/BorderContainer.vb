@@ -140,6 +140,7 @@ Public Class BorderContainer
                             e.Graphics.DrawRectangle(pn, rect)
                         Finally
                             e.Graphics.Clip = old
+                            old.Dispose()
                         End Try
                     End Using
                 End If

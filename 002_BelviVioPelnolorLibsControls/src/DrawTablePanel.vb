@@ -141,6 +141,7 @@ Public Class DrawTablePanel
                             g.DrawRectangle(pen_p, myRect)
                         Finally
                             g.Clip = clip
+                            clip.Dispose()
                         End Try
                     End Using
                 End If
