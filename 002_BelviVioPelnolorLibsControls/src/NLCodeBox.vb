@@ -774,7 +774,7 @@ Public Class NLCodeBox
   ''' <returns>コードの値を取得するプロパティ名。</returns>
   ''' <remarks>データ ビューに存在するプロパティ名である必要がある。</remarks>
   <Browsable(True), Category("Data")>
-  <DefaultValue("コードの値として使用するプロパティを示します。")>
+  <Description("コードの値として使用するプロパティを示します。"), DefaultValue("")>
   Public Property CodeMember As String
     Get
       Return m_CodeMember
@@ -812,7 +812,7 @@ Public Class NLCodeBox
   ''' <returns>表示名の値を取得するプロパティ名。</returns>
   ''' <remarks>データ ビューに存在するプロパティ名である必要がある。</remarks>
   <Browsable(True), Category("Data")>
-  <DefaultValue("テキストの値として使用するプロパティを示します。")>
+  <Description("テキストの値として使用するプロパティを示します。"), DefaultValue("")>
   Public Property TextMember As String
     Get
       Return m_TextMember

@@ -96,13 +96,15 @@ Namespace Controls
         ''' <summary>コード プロパティ名</summary>
         <Browsable(True)>
         <Category("Data")>
-        <DefaultValue("コードの値として使用するプロパティを示します。")>
+        <Description("コードの値として使用するプロパティを示します。")>
+        <DefaultValue("")>
         Public Property CodeMember As String
 
         ''' <summary>値 プロパティ名</summary>
         <Browsable(True)>
         <Category("Data")>
-        <DefaultValue("テキストの値として使用するプロパティを示します。")>
+        <Description("テキストの値として使用するプロパティを示します。")>
+        <DefaultValue("")>
         Public Property TextMember As String
 
         ''' <summary>コード欄の表示スタイル</summary>
