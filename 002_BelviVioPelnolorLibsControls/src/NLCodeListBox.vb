@@ -297,9 +297,9 @@ Public Class NLCodeListBox : Inherits NLPopupListBox
             Dim dmy_r1 As New Rectangle(e.Bounds.X, e.Bounds.Y, _codeWidth_i, e.Bounds.Height)
             Dim dmy_r2 As New Rectangle(e.Bounds.X + _codeWidth_i + pd_width_i, e.Bounds.Y, _
                                         e.Bounds.Width - _codeWidth_i - pd_width_i, e.Bounds.Height)
-            ' This is true only when State holds no flag besides Focus. Any other flag, such
-            ' as Selected, switches both cells to the colours in e.
-            Dim _no_select_b As Boolean = (e.State And Not System.Windows.Forms.DrawItemState.Focus) = 0
+            ' This is true when State does not hold the Selected flag. Selected switches both
+            ' cells to the colours in e.
+            Dim _no_select_b As Boolean = (e.State And System.Windows.Forms.DrawItemState.Selected) = 0
             ' Items hold row positions 0..Count-1, so e.Index addresses the view row directly.
             Dim cellValue_o As System.Data.DataRowView = Me.DataView.Item(e.Index)
             Dim cd_str As String = cellValue_o(CodeMemberNdx).ToString
