@@ -36,7 +36,7 @@ Public Class LibsTests
         Assert.Equal({"f"}, rows(1))
     End Sub
 
-    ' The bar shows the highest level set; an interrupt is dropped by a later lower-level message, clearing goes back down.
+    ' The bar shows the highest level set; a higher message is dropped by a later lower-level message, clearing goes back down.
     <Fact>
     Public Sub MessageBarShowsHighestLevel()
         Using bar As New PelnolorMessageBar()
@@ -48,6 +48,9 @@ Public Class LibsTests
             Assert.Equal("failed", bar.Text)
             c.ClearMessage(HMessage.Active)
             Assert.Equal("static", bar.Text)
+            c.SetMessage(HMessage.Active, HMessageInfo.Error, "failed")
+            c.SetMessage(HMessage.Static, HMessageInfo.Information, "ready")
+            Assert.Equal("ready", bar.Text)
             Assert.Throws(Of ArgumentOutOfRangeException)(Sub() c.SetMessage(CType(0, HMessage), HMessageInfo.None, "x"))
         End Using
     End Sub

@@ -65,10 +65,12 @@ Public Class HMessageBarController
 
         '指定した階層より上位の情報を無効化します。
         Select Case hierarchy
-            ' Only the Interrupt slot is cleared. Setting Static leaves an Active message
-            ' shown above it.
+            ' Every slot above the given hierarchy is cleared, so setting Static also drops
+            ' any Active message.
             Case HMessage.Static, HMessage.Active
-                m_Messages(HMessage.Interrupt) = HMessageItem.Empty
+                For i As Integer = CInt(hierarchy) + 1 To HMessage.Interrupt
+                    m_Messages(i) = HMessageItem.Empty
+                Next
             Case HMessage.Interrupt
                 'Nop
         End Select
