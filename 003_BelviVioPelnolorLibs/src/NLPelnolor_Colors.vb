@@ -36,7 +36,7 @@ Public NotInheritable Class NLPelnolor_Colors
     'Hiライト
     Friend Const NOR_HI_LT_BACK_S As String = "252, 242, 211" '薄い山吹色
     Friend Const NOR_HI_LT_FORE_S As String = "38, 38, 38" '濃いグレー
-    Friend Const EHI_LT_BACK_S As String = "255, 207, 149" '薄いオレンジ色
+    Friend Const EHI_LT_BACK_S As String = "255, 209, 153" '薄いオレンジ色
     Friend Const ERR_HI_LT_FORE_S As String = "Black" '黒
 
     '通常
