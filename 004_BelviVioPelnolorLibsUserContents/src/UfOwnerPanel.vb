@@ -230,7 +230,11 @@ Public Class UfOwnerPanel
             Return False
         End If
 
-        CloseContent_In(content, True)
+        If content Is m_CurrentContent Then
+            CloseCurrentContent_In(True)
+        Else
+            CloseContent_In(content, True)
+        End If
 
         Return True
     End Function
