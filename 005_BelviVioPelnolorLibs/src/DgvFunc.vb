@@ -167,7 +167,7 @@ Public NotInheritable Class DgvFunc
         End If
         If (dgv.FirstDisplayedScrollingColumnIndex + dcnt) <= columnIndex Then
             '要求列が表示域にない場合は、FirstDisplayedScrollingColumnIndexの解除とロックのため、スクロールバーを左端に移動する。
-            dgv.FirstDisplayedScrollingColumnIndex = dgv.ColumnCount - 1
+            dgv.FirstDisplayedScrollingColumnIndex = dgv.Columns.GetLastColumn(System.Windows.Forms.DataGridViewElementStates.Visible, System.Windows.Forms.DataGridViewElementStates.None).Index
             dgv.FirstDisplayedScrollingColumnIndex = columnIndex
         End If
 
