@@ -48,10 +48,10 @@ Public NotInheritable Class IOFunc
     ''' </summary>
     ''' <param name="fileName">ファイル名</param>
     Public Shared Function IsValidFileName(fileName As String) As Boolean
-        ' Null or empty counts as valid. Only invalid path characters are checked, so
-        ' separators such as "\" pass.
+        ' Null or empty counts as valid. Invalid file-name characters are checked, so
+        ' separators such as "\" are rejected.
         Return If(String.IsNullOrEmpty(fileName), True,
-                  If(fileName.IndexOfAny(Path.GetInvalidPathChars()) >= 0, False, True))
+                  If(fileName.IndexOfAny(Path.GetInvalidFileNameChars()) >= 0, False, True))
     End Function
 
     ''' <summary>テキストファイル行を列挙します。</summary>
