@@ -379,7 +379,7 @@ Public NotInheritable Class SjisFunc
     ' that break keeps SplitText from adding an empty last line. The trim below then keeps the
     ' final CRLF only when the input ended with a break. Example: "ab\n" gives "ab\r\n" and "ab"
     ' gives "ab".
-    Dim match As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(text, "^(.*?)(?:\r\n|\r|\n)$", OPTIONS)
+    Dim match As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(text, "^(.*?)(?:\r\n|\r|\n)\z", OPTIONS)
     If (match.Success) Then text = match.Groups(1).Value
 
     Dim sb As StringBuilder = New StringBuilder()
