@@ -97,8 +97,8 @@ Public NotInheritable Class StdFunc
   Public Shared Function RangeDesc(last As Integer, count As Integer) As IEnumerable(Of Integer)
     Dim start As Integer = count
     ' Enumerable.Range checks count and the upper bound at call time, while the Select runs
-    ' lazily. Each value is count - i - 1, so last 0 with count 3 gives 2, 1, 0.
-    Return Enumerable.Range(last, count).Select(Function(i) start - i - 1)
+    ' lazily. Each value is last + count - 1 - (i - last), so last 0 with count 3 gives 2, 1, 0.
+    Return Enumerable.Range(last, count).Select(Function(i) last + (start - 1) - (i - last))
   End Function
 #End Region
 #End Region
