@@ -75,17 +75,19 @@ Public Class ListInputTests
         Assert.Equal(300000, rows(0)("n1_base_kyuyo"))
     End Sub
 
-    ' J6: the check marks a missing required name and a reason the matrix refuses, moves to the first error, and registration is refused.
+    ' J6: the check marks a missing required name, a reason the matrix refuses and a number ending in a line feed, moves to the first error, and registration is refused.
     <Fact>
     Public Sub CheckMarksBadRowsAndRegistrationIsRefused()
         Using answer As New Windows.Forms.Timer With {.Interval = 100},
-              fm = OpenList(answer, Person(1000000001), Person(1000000002, DBNull.Value), Person(1000000003, n1:="12"))
+              fm = OpenList(answer, Person(1000000001), Person(1000000002, DBNull.Value), Person(1000000003, n1:="12"), Person(1000000004))
             Dim dgv = Grid(fm)
-            Click(fm, "btnStdCheck")
             Dim rows = PjData.Usr.T_TDKD.Rows
+            rows(3)("kiso_nen_no") = "123456789" & vbLf
+            Click(fm, "btnStdCheck")
             Assert.False(rows(0).HasErrors)
             Assert.Equal("必須項目が入力されていません。", rows(1).GetColumnError("simei_kj"))
             Assert.Equal("コード表外の値が入力されています。", rows(2).GetColumnError("n1_idou_jiyu"))
+            Assert.Equal("数値以外の文字が入力されています。", rows(3).GetColumnError("kiso_nen_no"))
             Assert.Equal("simei_kj", dgv.CurrentCell.OwningColumn.DataPropertyName)
             Assert.Equal(1, dgv.CurrentCell.RowIndex)
 

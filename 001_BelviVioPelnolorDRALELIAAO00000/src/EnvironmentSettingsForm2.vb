@@ -182,7 +182,7 @@ Public Class EnvironmentSettingsForm2
         }
             allGreen = allGreen And
                 ChkFunc.EvalText(ctl,
-                    Function(s As String) System.Text.RegularExpressions.Regex.IsMatch(s, "^[0-9]*$"))
+                    Function(s As String) System.Text.RegularExpressions.Regex.IsMatch(s, "\A[0-9]*\z"))
         Next
         If Not allGreen Then Return "数値以外の文字が入力されています。"
 

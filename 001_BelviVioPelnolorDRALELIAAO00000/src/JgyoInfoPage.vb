@@ -235,7 +235,7 @@ Partial Public Class JgyoInfoPage
         For Each ctl As Control In New Control() {numJgyoNo, txtPostalCode, txtJgyoPostalCode, txtSoufuPostalCode, txtKetteiSoufuPostalCode, txtHoujinNo}
             ' The pattern also matches an empty string, because emptiness is rejected by the
             ' required-field check above. Only ASCII 0-9 pass, so full-width digits fail.
-            isok = isok And ChkFunc.EvalText(ctl, Function(s) Regex.IsMatch(s, "^[0-9]*$"))
+            isok = isok And ChkFunc.EvalText(ctl, Function(s) Regex.IsMatch(s, "\A[0-9]*\z"))
         Next
         If Not isok Then
             Return "数値以外の文字が入力されています。"

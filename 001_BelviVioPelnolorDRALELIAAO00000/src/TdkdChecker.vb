@@ -51,7 +51,7 @@ Public NotInheritable Class TdkdChecker
     Dim repeatable As New CheckOneUnit(Function(r As DataRow, c As DataColumn) Not DbFunc.IsEmptyOrSpaceValue(r(c)), "必須項目が入力されていません。")
     Dim unrepeatable As New CheckOneUnit(Function(r As DataRow, c As DataColumn) DbFunc.IsEmptyOrSpaceValue(r(c)), "第２年金の項目が使用されています。")
     Dim codeRef As New CheckOneUnit(Function(r As DataRow, c As DataColumn) CodeViews.Item(c.ColumnName).Find(r(c)) >= 0, "コード表外の値が入力されています。")
-    Dim onlyDigit As New CheckOneUnit(Function(r As DataRow, c As DataColumn) Regex.IsMatch(r(c).ToString(), "^[0-9]*$"), "数値以外の文字が入力されています。")
+    Dim onlyDigit As New CheckOneUnit(Function(r As DataRow, c As DataColumn) Regex.IsMatch(r(c).ToString(), "\A[0-9]*\z"), "数値以外の文字が入力されています。")
     Dim inRange As New CheckOneUnit(
       Function(r As DataRow, c As DataColumn)
         Dim val As IComparable = TryCast(r(c), IComparable)

@@ -379,7 +379,7 @@ Public NotInheritable Class StrFunc
   ''' <returns>数値として認められる場合 True、それ以外の場合 False</returns>
   Public Overloads Shared Function IsNumeric(value As String) As Boolean
     ' Only ASCII 0 to 9 pass. Signs, decimal points and full-width digits all fail.
-    Return (Not String.IsNullOrEmpty(value) AndAlso Regex.IsMatch(value, "^[0-9]+$"))
+    Return (Not String.IsNullOrEmpty(value) AndAlso Regex.IsMatch(value, "\A[0-9]+\z"))
   End Function
 
   ''' <summary>
