@@ -168,7 +168,7 @@ Public Module Extension_IEnumerable
             ' condSeq is advanced once for every source element the predicate tests, matched or
             ' not, so elements are compared pairwise by position. For example, source {1,5,3} and
             ' condSeq {1,2,3} with equality yields 1 and 3.
-            For Each l As TSource In source.Where(Function(v As TSource)
+            For Each l As TSource In source.TakeWhile(Function(v As TSource) Not reachEndOfCondSeq).Where(Function(v As TSource)
                                                       Dim result As Boolean = condition(v, right.Current)
                                                       reachEndOfCondSeq = Not right.MoveNext()
                                                       Return result
