@@ -23,17 +23,17 @@ Public Class LibsTests
         Assert.Equal(4, SjisFunc.LenB("ｶﾅab"))
     End Sub
 
-    ' Tab text written by TsvWriter reads back by TsvReader, quotes and line breaks inside values included.
+    ' Tab text written by TsvWriter reads back by TsvReader, quotes, tabs and line breaks inside values included.
     <Fact>
     Public Sub TsvWrittenReadsBack()
         Dim p = Path.GetTempFileName()
         Using w As New TsvWriter(p)
             w.WriteLine({"say ""hi""" & vbCrLf & "next", "", "e"})
-            w.WriteLine({"f"})
+            w.WriteLine({"f", "a" & vbTab & "b", """x"" y"})
         End Using
         Dim rows = TsvReader.Enumerate(p).Select(Function(r) r.ToArray()).ToArray()
         Assert.Equal({"say ""hi""" & vbCrLf & "next", "", "e"}, rows(0))
-        Assert.Equal({"f"}, rows(1))
+        Assert.Equal({"f", "a" & vbTab & "b", """x"" y"}, rows(1))
     End Sub
 
     ' The bar shows the highest level set; a higher message is dropped by a later lower-level message, clearing goes back down.

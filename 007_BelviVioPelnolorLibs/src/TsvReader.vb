@@ -21,11 +21,11 @@ Public Class TsvReader
     ''' </summary>
     Shared Sub New()
         ' Every field must end in a tab. A quoted field is a quote, then characters other than
-        ' quote and tab or doubled quotes, then a closing quote. Any text after that, up to the
-        ' tab, is dropped. If that shape fails, the field is taken raw, quotes included.
+        ' a quote (tabs included) or doubled quotes, then a closing quote. Any text after that,
+        ' up to the tab, is dropped. If that shape fails, the field is taken raw, quotes included.
         s_reTsv = New Regex("(?:" + _
                                     "(?<QUOTED>" + _
-                                        """(?<DEQUOTE>(?:[^""\t]|(?<ESCAPED>""""))*)""" + _
+                                        """(?<DEQUOTE>(?:[^""]|(?<ESCAPED>""""))*)""" + _
                                         "[^\t]*" + _
                                     ")|(?<NORMAL>[^\t]*)" + _
                                 ")" + _

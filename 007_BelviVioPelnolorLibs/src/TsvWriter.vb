@@ -14,9 +14,9 @@ Public Class TsvWriter
   Private Const SEP As String = vbTab
   Private Const QUOTE As String = """"
   ''' <summary>
-  ''' Only CR or LF forces quoting. A tab or a quote on its own leaves the field unquoted.
+  ''' CR, LF, a tab or a quote forces quoting.
   ''' </summary>
-  Private Shared s_reNeedQuote As Regex = New Regex("[" & vbCr & vbLf & "]", RegexOptions.ExplicitCapture)
+  Private Shared s_reNeedQuote As Regex = New Regex("[" & vbCr & vbLf & vbTab & QUOTE & "]", RegexOptions.ExplicitCapture)
 #End Region
 
 #Region "変数"
