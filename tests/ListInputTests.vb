@@ -58,7 +58,7 @@ Public Class ListInputTests
         Return PjData.Usr.T_TDKD.Rows.Cast(Of DataRow)().ToArray()
     End Function
 
-    ' J6: a row added to the list's data and a change are registered and read back.
+    ' A row added to the list's data and a change are registered and read back.
     <Fact>
     Public Sub EnteredRowsAreRegisteredAndReadBack()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
@@ -75,7 +75,7 @@ Public Class ListInputTests
         Assert.Equal(300000, rows(0)("n1_base_kyuyo"))
     End Sub
 
-    ' J6: the check marks a missing required name, a reason the matrix refuses and a number ending in a line feed, moves to the first error, and registration is refused.
+    ' The check marks a missing required name, a reason the matrix refuses and a number ending in a line feed, moves to the first error, and registration is refused.
     <Fact>
     Public Sub CheckMarksBadRowsAndRegistrationIsRefused()
         Using answer As New Windows.Forms.Timer With {.Interval = 100},
@@ -98,7 +98,7 @@ Public Class ListInputTests
         Assert.Equal(250000, Reload()(0)("n1_base_kyuyo"))
     End Sub
 
-    ' J6: a deleted row is registered as deleted; undo brings back what was changed and not registered.
+    ' A deleted row is registered as deleted; undo brings back what was changed and not registered.
     <Fact>
     Public Sub DeleteIsRegisteredAndUndoRestores()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001), Person(1000000002))
@@ -115,7 +115,7 @@ Public Class ListInputTests
         Assert.Equal({1000000002L}, Reload().Select(Function(r) r.Field(Of Long)("knyu_no")))
     End Sub
 
-    ' J5: 個別入力 on the blank row Mono adds for the new row opens a new record; the blank row is dropped.
+    ' 個別入力 on the blank row Mono adds for the new row opens a new record; the blank row is dropped.
     <Fact>
     Public Sub EditOnTheNewRowOpensANewRecord()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
@@ -128,7 +128,7 @@ Public Class ListInputTests
         End Using
     End Sub
 
-    ' J6/J8: deleting all rows (as export does) leaves no current cell, not the new row (Mono adds rows there).
+    ' Deleting all rows (as export does) leaves no current cell, not the new row (Mono adds rows there).
     <Fact>
     Public Sub DeletingAllRowsAddsNoBlankRow()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
@@ -141,7 +141,7 @@ Public Class ListInputTests
         End Using
     End Sub
 
-    ' J6: filtering while a cell is in edit writes its value into no other row.
+    ' Filtering while a cell is in edit writes its value into no other row.
     <Fact>
     Public Sub FilterChangesNoRow()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001), Person(1000000002, "鈴木　一郎", "31"))
@@ -161,7 +161,7 @@ Public Class ListInputTests
         End Using
     End Sub
 
-    ' J6/J11: an emptied number cell stores no value and lets the cursor go.
+    ' An emptied number cell stores no value and lets the cursor go.
     <Fact>
     Public Sub EmptiedNumberCellStoresNoValue()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
@@ -176,7 +176,7 @@ Public Class ListInputTests
         End Using
     End Sub
 
-    ' J6: a right click on the new row gives the new-row menu.
+    ' A right click on the new row gives the new-row menu.
     <Fact>
     Public Sub RightClickOnTheNewRowGivesTheNewRowMenu()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001))
@@ -187,7 +187,7 @@ Public Class ListInputTests
         End Using
     End Sub
 
-    ' J10: the selected rows go to the clipboard as tab text and as Shift-JIS CSV, in the grid's column order.
+    ' The selected rows go to the clipboard as tab text and as Shift-JIS CSV, in the grid's column order.
     <Fact>
     Public Sub CopyPutsSelectedRowsAsTabTextAndShiftJisCsv()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001), Person(1000000002, "鈴木　花子"))
@@ -203,7 +203,7 @@ Public Class ListInputTests
         End Using
     End Sub
 
-    ' J10: rows chosen as a user does, a click on one row header and a Shift+click on another, are all copied.
+    ' Rows chosen as a user does, a click on one row header and a Shift+click on another, are all copied.
     <Fact>
     Public Sub ShiftClickedRowsAreAllCopied()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer, Person(1000000001), Person(1000000002), Person(1000000003))
@@ -216,7 +216,7 @@ Public Class ListInputTests
         End Using
     End Sub
 
-    ' J12: the list's (テスト) button opens the test screen, whose Copy Matrix puts the reason matrix on the clipboard.
+    ' The list's (テスト) button opens the test screen, whose Copy Matrix puts the reason matrix on the clipboard.
     <Fact>
     Public Sub TestButtonOpensTheTestScreen()
         Using answer As New Windows.Forms.Timer With {.Interval = 100}, fm = OpenList(answer)

@@ -9,7 +9,7 @@ Public Class StartupTests
         Return Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ext)
     End Function
 
-    ' J1: a fresh install opens its data and reaches the menu, which asks for the office and keeps the entry buttons off.
+    ' A fresh install opens its data and reaches the menu, which asks for the office and keeps the entry buttons off.
     <Fact>
     Public Sub FreshStartShowsMenuAskingForOffice()
         PjData.CreateDUsr(True)
@@ -25,7 +25,7 @@ Public Class StartupTests
         End Using
     End Sub
 
-    ' J1: the lock refuses a second holder and tells who holds it; releasing it removes the file.
+    ' The lock refuses a second holder and tells who holds it; releasing it removes the file.
     <Fact>
     Public Sub LockRefusesSecondHolderUntilReleased()
         Dim p = TempPath(".lck")
@@ -42,7 +42,7 @@ Public Class StartupTests
         End Using
     End Sub
 
-    ' J2: system data made by its create path opens; a file of another major version is refused.
+    ' System data made by its create path opens; a file of another major version is refused.
     <Fact>
     Public Sub SystemDataCreatedOpensAndOtherMajorVersionIsRefused()
         Dim p = TempPath(".dbx")
@@ -60,7 +60,7 @@ Public Class StartupTests
         Assert.Throws(Of FileNotFoundException)(Function() New SystemDataStore(TempPath(".dbx")))
     End Sub
 
-    ' J2/J4: user data made by its create path keeps T_PROP across a reopen; create refuses an existing file unless told to overwrite.
+    ' User data made by its create path keeps T_PROP across a reopen; create refuses an existing file unless told to overwrite.
     <Fact>
     Public Sub UserDataPropertiesStoredAndReadBack()
         Dim p = TempPath(".db3")
@@ -80,7 +80,7 @@ Public Class StartupTests
         End Using
     End Sub
 
-    ' J3: the layout stored at exit is restored at the next start.
+    ' The layout stored at exit is restored at the next start.
     <Fact>
     Public Sub LayoutStoredAtExitIsRestored()
         Using f As New Form With {.StartPosition = FormStartPosition.Manual, .Bounds = New Rectangle(10, 20, 700, 500)}
