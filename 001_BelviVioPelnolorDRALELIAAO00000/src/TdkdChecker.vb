@@ -79,7 +79,7 @@ Public NotInheritable Class TdkdChecker
       Function(r As DataRow, c As DataColumn) String.Format("{0}桁の値が必要です。", c.MaxLength))
     Dim canNoZero As New CheckOneUnit(Function(r As DataRow, c As DataColumn) StrFunc.ToNum(Of Long)(r(c).ToString()) <> 0, "0を指定することはできません。")
     ' This passes only for exact thousands: 250000 passes and 250500 fails.
-    Dim canNoNumLessThenThousand As New CheckOneUnit(Function(r As DataRow, c As DataColumn) StrFunc.ToNum(Of Long)(r(c).ToString()) Mod 1000 = 0, "千円未満の端数を指定することはできません。")
+    Dim canNoNumLessThanThousand As New CheckOneUnit(Function(r As DataRow, c As DataColumn) StrFunc.ToNum(Of Long)(r(c).ToString()) Mod 1000 = 0, "千円未満の端数を指定することはできません。")
     Dim SjisDetailFunc = Function(s As String)
         Dim info As StringCharInfo = SjisFunc.GetUnconvatableShiftJIS(s)
         If info Is Nothing Then Return ""
@@ -111,7 +111,7 @@ Public NotInheritable Class TdkdChecker
     chks.Add("n1_idou_jiyu", {codeRef})
     chks.Add("n2_idou_jiyu", {codeRef})
     chks.Add("idou_ymd", {onlyDigit, realDate})
-    chks.Add("n1_base_kyuyo", {onlyDigit, inRange, canNoNumLessThenThousand})
+    chks.Add("n1_base_kyuyo", {onlyDigit, inRange, canNoNumLessThanThousand})
     chks.Add("kyoju_kbn", {codeRef})
     chks.Add("postal_code", {onlyDigit, canMatchLen})
     chks.Add("addr_kn", {canNoCtrlCode, safeShiftJIS, onlyHalfSize, safeShiftJISLen})

@@ -226,13 +226,13 @@ Public Class DataGridViewEx
             ' OnMouseHWheel
             OnMouseHWheel(e)
             ' WheelHScroll
-            ret = WheelHScrooll(e)
+            ret = WheelHScroll(e)
         End If
 
         Return ret
     End Function
     ' WM_MOUSEHWHEEL において、横スクロールを実行する
-    Private Function WheelHScrooll(ByVal e As MouseEventArgs) As IntPtr
+    Private Function WheelHScroll(ByVal e As MouseEventArgs) As IntPtr
         ' マウスホイールの積分値を更新する
         m_HWheelDelta += e.Delta
 
