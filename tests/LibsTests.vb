@@ -83,4 +83,24 @@ Public Class LibsTests
         End Using
     End Sub
 
+    ' Clear and InitializeCode set the code without index events; choosing an index raises them.
+    <Fact>
+    Public Sub CodeBoxRaisesIndexEventsOnlyWhenAsked()
+        Dim t As New DataTable()
+        t.Columns.Add("code") : t.Columns.Add("name")
+        t.Rows.Add("11", "新規取得") : t.Rows.Add("13", "転入")
+        Dim log As New List(Of String)
+        Using f As New Form, ctb As New NLCodeTextBox() With {.CodeMember = "code", .TextMember = "name", .DataView = t.DefaultView}
+            f.Controls.Add(ctb)
+            f.Show()
+            AddHandler ctb.SelectedIndexChanged, Sub() log.Add("selected")
+            AddHandler ctb.FitCodeIndexChanged, Sub() log.Add("fit")
+            ctb.InitializeCode("13")
+            ctb.Clear()
+            Assert.Empty(log)
+            ctb.SelectedIndex = 1
+            Assert.Equal({"selected", "fit"}, log)
+        End Using
+    End Sub
+
 End Class

@@ -349,9 +349,9 @@ Public Class NLCodeBox
 
     m_CodeModified = newCodeModified
     If index < 0 Then
-      SetTextWrapper("", False, False, False)
+      SetTextWrapper("", False, True, False)
     Else
-      SetTextWrapper(GetCodeString(index), False, False, False)
+      SetTextWrapper(GetCodeString(index), False, True, False)
       SelectAll()
     End If
 
@@ -458,9 +458,9 @@ Public Class NLCodeBox
       m_CodeModified = True
     End If
 
-    ' Index events are raised for every text change, including those made through SetTextWrapper
-    ' with its flags off.
-    SetIndexFromText(Text, True)
+    ' Index events follow the raiseIndexChanged flag of SetTextWrapper; Clear and InitializeCode
+    ' change the text without them.
+    SetIndexFromText(Text, m_RaiseIndexChanged)
 
     ' テキストが初期化される前に必要なイベントを呼び出すことで
     ' 例外などの原因が発生する事を回避する
