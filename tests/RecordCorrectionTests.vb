@@ -77,6 +77,16 @@ Public Class RecordCorrectionTests
     End Sub
 
     <Fact>
+    Public Sub ReportWithNoRowsKeepsOneSheet()
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "idkt_empty.xlsx")
+        ReportIdkt.Execute(New IdktHeaderInfo(PjData.Usr.T_PROP), PjPath.GetReportIdktTemplatePath(), path)
+        Using wb As New XLWorkbook(path)
+            Assert.Equal({"BOX用1"}, wb.Worksheets.Select(Function(s) s.Name))
+        End Using
+        File.Delete(path)
+    End Sub
+
+    <Fact>
     Public Sub HundredFirstRowRefused()
         For i = 1 To PjConsts.MaxIdktDataCount
             AddRow(i, "11")

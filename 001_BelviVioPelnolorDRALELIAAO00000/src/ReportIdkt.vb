@@ -286,8 +286,8 @@ Public NotInheritable Class ReportIdkt
       Using cmd = PjData.Usr.Cmd_T_IDKT_Select_Cnt()
         SAKUIN_MAX = CInt(cmd.ExecuteScalar())
         ' The needed sheet count is rows divided by four, rounded up; for example 9 rows give
-        ' floor(8/4)+1 = 3 sheets.
-        SAKUIN_MAX = CInt(Math.Floor((SAKUIN_MAX - 1) / 4) + 1)
+        ' floor(8/4)+1 = 3 sheets. With no rows the first sheet stays, so the report is empty.
+        SAKUIN_MAX = Math.Max(1, CInt(Math.Floor((SAKUIN_MAX - 1) / 4) + 1))
       End Using
 
       ' The end bound is read once, before any deletion. Sheets must be named BOX用1, BOX用2 and so
